@@ -191,4 +191,12 @@ Partial Public Class FormChart
     ''' Starts False, so the form begins in the not-3D state.
     ''' </summary>
     Dim mboo3D As Boolean = False
+
+    'PLACEHOLDER: being written (issue 8)
+    Private Sub mSubMenuListText()
+    End Sub
+
+    'PLACEHOLDER: being written (issue 8)
+    Private Sub mSubChart_Main()
+    End Sub
 End Class

@@ -5,6 +5,11 @@
 ''' </summary>
 Public Class FormDbSelect
 
+    '処理結果ステータス
+    Private Const ConstStatus0 As Integer = 0                   '正常
+    Private Const ConstStatus1 As Integer = 1                   'データベースのバージョンが古い
+    Private Const ConstStatus9 As Integer = 9                   '異常
+
 
     ''' <summary>
     ''' Book ids. New ids are max + 1, so an id is never reused while books remain.

@@ -39,4 +39,10 @@ Partial Class FormMain
     Friend WithEvents ToolStripMenuItemBackup As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItemRestore As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+
+    'PLACEHOLDER: InitializeComponent is being written (issue 4)
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+    End Sub
 End Class

@@ -7,6 +7,10 @@ Option Explicit On
 ''' </summary>
 Public Class FormMstGoodsDetails
 
+    '処理結果ステータス
+    Private Const C_STS_NOERROR As Integer = 0                  '正常
+    Private Const C_STS_ERROR As Integer = 9                    '異常
+
     ' 処理説明：フォームロード時の処理
     ' 　　　　：
     ' 戻り値　：なし

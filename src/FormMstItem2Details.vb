@@ -1,5 +1,11 @@
 Public Class FormMstItem2Details
 
+    '処理結果ステータス
+    Private Enum EN_GENERAL_RETURN
+        Normal = 0                                              '正常
+        InputError = 1                                          '入力エラー（使用中）
+    End Enum
+
     ''' <summary>
     ''' Filled once in Load and read on OK to turn the selected combo item back into its id.
     ''' </summary>

@@ -3,6 +3,15 @@
 ''' </summary>
 Public Class FormRate
 
+    '処理結果ステータス
+    Public Enum EnumStatus
+        KOTEI = 0                                               '確定
+        UPDATE_MIKAKUTEI = 1                                    '更新未確定（既に登録済み）
+        SYORI_CHU = 2                                           '処理中
+        CHUSHI = 3                                              '中止
+        ERR = 9                                                 '異常
+    End Enum
+
     Private mobjAssistCurrencyKey As New ArrayList         '通貨KEY
     ''' <summary>
     ''' Holds one first rate per currency, in combo order. These values go to Control_FormRate_OK

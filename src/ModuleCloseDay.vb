@@ -54,9 +54,9 @@ Module ModuleCloseDay
     Public Function gintFncCloseDay_CloseYear(ByVal BaseDate As Date) As Integer
         Dim workDate As Date = BaseDate
 
-        ' Days before the start day belong to the previous month's period. With the 99 setting no
-        ' day reaches it, so every date shifts back one month.
-        If Day(workDate) >= gtypCommonSetting.FirstDayOfMonth Then
+        ' Days before the month's start date belong to the previous month's period. With the 99
+        ' setting only the month's last day reaches it, so every other date shifts back one month.
+        If workDate >= gdatFncCloseMonthFirstDate(Year(workDate), Month(workDate)) Then
             '指定された日が決算月変わり起算日より後であれば、そのまま計算対象とする
         Else
             '指定された日が決算月変わり起算日より前であれば、一ヶ月前の日付をもって計算対象とする
@@ -86,7 +86,7 @@ Module ModuleCloseDay
 
         ' Uses the same shift rule as gintFncCloseDay_CloseYear; keep the two in step. Example
         ' with start day 25: 2010-03-24 gives 2.
-        If Day(workDate) >= gtypCommonSetting.FirstDayOfMonth Then
+        If workDate >= gdatFncCloseMonthFirstDate(Year(workDate), Month(workDate)) Then
             '指定された日が決算月変わり起算日より後であれば、そのまま計算対象とする
         Else
             '指定された日が決算月変わり起算日より前であれば、一ヶ月前の日付をもって計算対象とする
@@ -106,5 +106,27 @@ Module ModuleCloseDay
         workDate = New DateTime(Year(workDate), Month(workDate), 1)
         workDate = DateAdd(DateInterval.Day, -1, workDate)
         Return workDate
+    End Function
+    ''' <summary>
+    ''' 指定された日付が属する決算年度・決算月度と、その月度・年度の初日と末日を返します。
+    ''' </summary>
+    Public Function gtypFncCloseDay(ByVal BaseDate As Date) As Type_CommonCloseDay
+        Dim typCloseDay As New Type_CommonCloseDay
+        Dim intMonthYear As Integer = Year(BaseDate)
+
+        typCloseDay.CloseYear = gintFncCloseDay_CloseYear(BaseDate)
+        typCloseDay.CloseMonth = gintFncCloseDay_CloseMonth(BaseDate)
+
+        '月度が前の暦年に戻った場合（1月の月度開始日前）は、月度の暦年も一年戻す
+        If typCloseDay.CloseMonth > Month(BaseDate) Then
+            intMonthYear = intMonthYear - 1
+        End If
+
+        typCloseDay.MonthFirstDate = gdatFncCloseMonthFirstDate(intMonthYear, typCloseDay.CloseMonth)
+        typCloseDay.MonthLastDate = DateAdd(DateInterval.Day, -1, gdatFncCloseMonthFirstDate(Year(DateAdd(DateInterval.Month, 1, typCloseDay.MonthFirstDate)), Month(DateAdd(DateInterval.Month, 1, typCloseDay.MonthFirstDate))))
+        typCloseDay.YearFirstDate = gdatFncCloseMonthFirstDate(typCloseDay.CloseYear, gtypCommonSetting.FirstMonthOfYear)
+        typCloseDay.YearLastDate = DateAdd(DateInterval.Day, -1, gdatFncCloseMonthFirstDate(typCloseDay.CloseYear + 1, gtypCommonSetting.FirstMonthOfYear))
+
+        Return typCloseDay
     End Function
 End Module

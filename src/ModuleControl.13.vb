@@ -3,6 +3,10 @@ Option Explicit On
 
 Partial Module ModuleControl
 
+    '処理結果ステータス
+    Public Const Status_0_Normal As Integer = 0                 '正常
+    Public Const Status_9_Complete As Integer = 9               '異常
+
     ''--------------------------------------------------------------------------------
     ''　機能：環境設定[formOption]画面のロード処理
     ''　引数：なし
@@ -1041,6 +1045,13 @@ Partial Module ModuleControl
         ''処理ステータス設定
         typFrmArg.Status = Status_0_Normal
         Return typFrmArg
+    End Function
+
+    'PLACEHOLDER: being written (issue 3)
+    Public Function Control_FormStartup_Ok(ByVal Standard As Boolean) As TypeC_Common
+        Dim typReturn As New TypeC_Common
+        typReturn.Status = 9
+        Return typReturn
     End Function
 
 End Module

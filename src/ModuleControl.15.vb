@@ -7,6 +7,10 @@ Imports NormeTor.ModuleModelDelete
 
 Partial Module ModuleControl
 
+    '処理結果ステータス
+    Public Const gc_intNormal As Integer = 0                    '正常
+    Public Const gc_intError As Integer = 9                     '異常
+
     '****************************************************************
     'FormBudget_YearInput
 
@@ -391,102 +395,6 @@ Partial Module ModuleControl
         Dim Top As Integer
         Dim Width As Integer
         Dim Height As Integer
-    End Structure
-
-    Public Structure TypeC_FormBudget_MonthInput
-        Dim Status As Integer
-        Dim FromAmount As Decimal
-        Dim ToAmount As Decimal
-    End Structure
-
-    Public Structure TypeC_FormBudget_MonthList
-        Dim Status As Integer
-        Dim TableBalanceKbn As ArrayList
-        Dim TableItemId As ArrayList
-        Dim TableItemName As ArrayList
-        Dim TableBudgetM1 As ArrayList
-        Dim TableAmountM1 As ArrayList
-        Dim TableZanM1 As ArrayList
-        Dim SumBudgetSyunyuM1 As Decimal
-        Dim SumBudgetSisyutuM1 As Decimal
-        Dim ProBudgetM1 As Decimal
-        Dim SumAmountSyunyuM1 As Decimal
-        Dim SumAmountSisyutuM1 As Decimal
-        Dim ProAmountM1 As Decimal
-        Dim SumZanSyunyuM1 As Decimal
-        Dim SumZanSisyutuM1 As Decimal
-        Dim ProZanM1 As Decimal
-        Dim TableBudgetM2 As ArrayList
-        Dim TableAmountM2 As ArrayList
-        Dim TableZanM2 As ArrayList
-        Dim SumBudgetSyunyuM2 As Decimal
-        Dim SumBudgetSisyutuM2 As Decimal
-        Dim ProBudgetM2 As Decimal
-        Dim SumAmountSyunyuM2 As Decimal
-        Dim SumAmountSisyutuM2 As Decimal
-        Dim ProAmountM2 As Decimal
-        Dim SumZanSyunyuM2 As Decimal
-        Dim SumZanSisyutuM2 As Decimal
-        Dim ProZanM2 As Decimal
-    End Structure
-
-    Public Structure TypeC_FormBudget_YearList
-        Dim Status As Integer
-        Dim TableBalanceKbn As ArrayList
-        Dim TableItemId As ArrayList
-        Dim TableItemName As ArrayList
-        Dim TableBudgetM1 As ArrayList
-        Dim TableBudgetM2 As ArrayList
-        Dim TableBudgetM3 As ArrayList
-        Dim TableBudgetM4 As ArrayList
-        Dim TableBudgetM5 As ArrayList
-        Dim TableBudgetM6 As ArrayList
-        Dim TableBudgetM7 As ArrayList
-        Dim TableBudgetM8 As ArrayList
-        Dim TableBudgetM9 As ArrayList
-        Dim TableBudgetM10 As ArrayList
-        Dim TableBudgetM11 As ArrayList
-        Dim TableBudgetM12 As ArrayList
-        Dim TableBudgetTotal As ArrayList
-        Dim SumBudgetSyunyuM1 As Decimal
-        Dim SumBudgetSyunyuM2 As Decimal
-        Dim SumBudgetSyunyuM3 As Decimal
-        Dim SumBudgetSyunyuM4 As Decimal
-        Dim SumBudgetSyunyuM5 As Decimal
-        Dim SumBudgetSyunyuM6 As Decimal
-        Dim SumBudgetSyunyuM7 As Decimal
-        Dim SumBudgetSyunyuM8 As Decimal
-        Dim SumBudgetSyunyuM9 As Decimal
-        Dim SumBudgetSyunyuM10 As Decimal
-        Dim SumBudgetSyunyuM11 As Decimal
-        Dim SumBudgetSyunyuM12 As Decimal
-        Dim SumBudgetSyunyuTotal As Decimal
-        Dim SumBudgetSisyutuM1 As Decimal
-        Dim SumBudgetSisyutuM2 As Decimal
-        Dim SumBudgetSisyutuM3 As Decimal
-        Dim SumBudgetSisyutuM4 As Decimal
-        Dim SumBudgetSisyutuM5 As Decimal
-        Dim SumBudgetSisyutuM6 As Decimal
-        Dim SumBudgetSisyutuM7 As Decimal
-        Dim SumBudgetSisyutuM8 As Decimal
-        Dim SumBudgetSisyutuM9 As Decimal
-        Dim SumBudgetSisyutuM10 As Decimal
-        Dim SumBudgetSisyutuM11 As Decimal
-        Dim SumBudgetSisyutuM12 As Decimal
-        Dim SumBudgetSisyutuTotal As Decimal
-        Dim ProBudgetM1 As Decimal
-        Dim ProBudgetM2 As Decimal
-        Dim ProBudgetM3 As Decimal
-        Dim ProBudgetM4 As Decimal
-        Dim ProBudgetM5 As Decimal
-        Dim ProBudgetM6 As Decimal
-        Dim ProBudgetM7 As Decimal
-        Dim ProBudgetM8 As Decimal
-        Dim ProBudgetM9 As Decimal
-        Dim ProBudgetM10 As Decimal
-        Dim ProBudgetM11 As Decimal
-        Dim ProBudgetM12 As Decimal
-        Dim ProBudgetTotal As Decimal
     End Structure
 
     Public Structure TypeC_FormChartFlagAccount_Load

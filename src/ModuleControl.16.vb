@@ -510,6 +510,9 @@ Partial Module ModuleControl
 
 #Region " プログラム情報 (FormMstItem1Details) "
 
+   ''' <summary>
+   ''' Result of Control_FormMstItem1Details_Load. It stays at default values for a new item.
+   ''' </summary>
    Public Structure TypeC_FormMstItem1Details_Load
       Dim Status As Integer
       Dim ItemId As Integer
@@ -772,6 +775,10 @@ Partial Module ModuleControl
       Dim Comment As String
    End Structure
 
+   ''' <summary>
+   ''' Input to Control_FormMstShopDetails_OK. A ShopId of 0 means a new shop, and any other value
+   ''' is the id of an existing shop to update.
+   ''' </summary>
    Public Structure TypeC_FormMstShopDetails_OK
       Dim ShopId As Integer
       Dim Name As String
@@ -820,6 +827,8 @@ Partial Module ModuleControl
    ''' <summary>
    ''' The Assist lists come in Key and Name pairs that must stay the same length. The single-record
    ''' fields below them describe one account.
+   ''' Each Assist pair holds dropdown keys and names that match by index, for example
+   ''' AssistDebitAccountId(i) and AssistDebitAccountName(i).
    ''' </summary>
    Public Structure TypeC_FormMstAccountDetails_Load
       Dim Status As Integer
@@ -912,6 +921,11 @@ Partial Module ModuleControl
 
 #Region " レポート情報 (Schedule) "
 
+
+   '処理結果ステータス
+   Public Enum EnumStatusType
+      Success = 0                                               '正常
+   End Enum
    Public Structure TypeC_FormSchedule_CalendarRefresh
       Dim Status As Integer
       Dim TableId As System.Collections.ArrayList

@@ -600,4 +600,72 @@ Control_FormInputAuto_ListViewMainRefresh_Err:
         Return (typC_Common)
     End Function
 
+    ''' <summary>
+    ''' Writes the summary grid to a CSV file: the grid's headers, then one line per row. Category
+    ''' and sub-item rows are named from the masters (the grid's own text carries the expand mark);
+    ''' the other rows keep their label. Amounts go through mstrValue. Status 0 on success, 9 when
+    ''' writing throws.
+    ''' </summary>
+    Public Function Control_FormMain_CsvTable(ByVal dgvDataGridViewTable As DataGridView, ByVal MonthFlag As Boolean, ByVal FileName As String, _
+                                              ByVal TableDataKbn As ArrayList, ByVal TableBalanceKbn As ArrayList, _
+                                              ByVal TableItem1Id As ArrayList, ByVal TableItem2Id As ArrayList) As TypeC_Common
+        Dim typC_Common As TypeC_Common = Nothing
+        Dim outFile As IO.StreamWriter = Nothing  ' 書き込みファイル 
+        Dim strLine As String
+        Dim strName As String
+
+        ' 戻り値を初期化 
+        typC_Common.Status = 9
+
+        Try
+            outFile = New IO.StreamWriter(FileName, False, System.Text.Encoding.Default)
+
+            ' 見出し
+            strLine = ""
+            For j As Integer = 0 To dgvDataGridViewTable.Columns.Count - 1
+                If j > 0 Then strLine = strLine & ","
+                strLine = strLine & dgvDataGridViewTable.Columns(j).HeaderText
+            Next
+            outFile.WriteLine(strLine)
+
+            For i As Integer = 0 To dgvDataGridViewTable.Rows.Count - 1
+                ' 項目名
+                Select Case TableDataKbn(i)
+                    Case gC_TableDataKbn_Sum
+                        strName = Model_SelectMstItem1(TableItem1Id(i)).ItemName
+                    Case gC_TableDataKbn_Details
+                        strName = Model_SelectMstItem2(TableItem1Id(i), TableItem2Id(i)).Item2Name
+                    Case Else
+                        strName = dgvDataGridViewTable.Rows(i).Cells(0).Value
+                End Select
+                strLine = strName
+
+                ' 金額
+                For j As Integer = 1 To dgvDataGridViewTable.Columns.Count - 1
+                    strLine = strLine & "," & mstrValue(dgvDataGridViewTable.Rows(i).Cells(j).Value)
+                Next
+                outFile.WriteLine(strLine)
+            Next
+
+            outFile.Close()
+        Catch ex As Exception
+            typC_Common.Status = 9
+            Return (typC_Common)
+        End Try
+
+        typC_Common.Status = 0
+        Return (typC_Common)
+    End Function
+
+    ''' <summary>
+    ''' An amount cell's value as CSV text: a plain number with no group separators, and empty
+    ''' for an empty cell.
+    ''' </summary>
+    Private Function mstrValue(ByVal Value As Object) As String
+        If Value Is Nothing OrElse IsDBNull(Value) OrElse CStr(Value) = "" Then
+            Return ""
+        End If
+        Return CStr(gdecFncSpaceCDec(CStr(Value)))
+    End Function
+
 End Module ' ModuleControl

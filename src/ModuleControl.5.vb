@@ -433,6 +433,202 @@ Partial Module ModuleControl
 
 #End Region ' Control_FormBudget_FormPosition_Save 
 
+#Region "Control_FormReport_FormPosition_Load"
+
+    ''' <summary>
+    ''' Returns the report window's state, position and size, as the budget form's load does.
+    ''' </summary>
+    Public Function Control_FormReport_FormPosition_Load(ByVal FormName As String) As TypeC_FormReport_FormPosition_Load
+        Dim ctypCommon As New TypeC_FormReport_FormPosition_Load
+        Dim mtypCommon As New TypeM_CommonFormPosition_Load
+
+        ctypCommon.Status = CommonConst.Status_UnExpectedError
+        mtypCommon = Model_CommonFormPosition_Load(FormName)
+        If mtypCommon.Status = CommonConst.Status_SUCCESS Then
+        Else
+            Return ctypCommon
+        End If
+
+        '戻り値
+        ctypCommon.WindowState = mtypCommon.WindowState
+        ctypCommon.Left = mtypCommon.Left
+        ctypCommon.Top = mtypCommon.Top
+        ctypCommon.Width = mtypCommon.Width
+        ctypCommon.Height = mtypCommon.Height
+
+        ctypCommon.Status = CommonConst.Status_SUCCESS
+        Return ctypCommon
+
+    End Function
+
+#End Region ' Control_FormReport_FormPosition_Load
+
+#Region "Control_FormReport_FormPosition_Save"
+
+    ''' <summary>
+    ''' Stores the report window's geometry in its own transaction, as the budget form's save does.
+    ''' </summary>
+    Public Function Control_FormReport_FormPosition_Save(ByVal typArg As TypeC_FormReport_FormPosition_Save) As TypeC_Common
+        Dim ctypCommon As New TypeC_Common
+        Dim typFormPosition_Save As New TypeM_CommonFormPosition_Save
+
+        ctypCommon.Status = CommonConst.Status_UnExpectedError
+
+        'トランザクション開始
+        gadoTransaction = gadoConnection.BeginTransaction
+
+        'フォームの位置を記録する
+        typFormPosition_Save.FormName = typArg.FormName
+        typFormPosition_Save.WindowState = typArg.WindowState
+        typFormPosition_Save.Left = typArg.Left
+        typFormPosition_Save.Top = typArg.Top
+        typFormPosition_Save.Width = typArg.Width
+        typFormPosition_Save.Height = typArg.Height
+        Model_CommonFormPosition_Save(typFormPosition_Save)
+
+        'コミット
+        Try
+            gadoTransaction.Commit()
+            gadoTransaction.Dispose()
+        Catch ex As Exception
+            Return ctypCommon
+        End Try
+
+        ctypCommon.Status = CommonConst.Status_SUCCESS
+        Return ctypCommon
+
+    End Function
+
+#End Region ' Control_FormReport_FormPosition_Save
+
+#Region "Control_FormReport_ReportRefresh"
+
+    ''' <summary>
+    ''' Every account with its balance (opening amount plus entries, in yen) on SelectDate. The
+    ''' three lists are parallel.
+    ''' </summary>
+    Public Function Control_FormReport_ReportRefresh(ByVal SelectDate As Date) As TypeC_FormReport_ReportRefresh
+        Dim ctypReport As New TypeC_FormReport_ReportRefresh
+        Dim typAccountList As TypeM_SelectAccountList
+        Dim typAccountBalance As TypeM_CommonAccountBalance
+
+        ctypReport.Status = CommonConst.Status_UnExpectedError
+        ctypReport.AccountId = New ArrayList
+        ctypReport.AccountName = New ArrayList
+        ctypReport.AccountAmount = New ArrayList
+
+        '口座一覧
+        typAccountList = Model_SelectAccountList()
+        If typAccountList.Status = 9 Then
+            Return ctypReport
+        End If
+
+        '口座ごとの残高
+        For i As Integer = 0 To typAccountList.Id.Count - 1
+            typAccountBalance = Model_CommonAccountBalance(SelectDate, typAccountList.Id(i), True, True, False)
+            If typAccountBalance.Status = CommonConst.Status_SUCCESS Then
+            Else
+                Return ctypReport
+            End If
+            ctypReport.AccountId.Add(typAccountList.Id(i))
+            ctypReport.AccountName.Add(typAccountList.AccountName(i))
+            ctypReport.AccountAmount.Add(typAccountBalance.Amount)
+        Next
+
+        ctypReport.Status = CommonConst.Status_SUCCESS
+        Return ctypReport
+
+    End Function
+
+#End Region ' Control_FormReport_ReportRefresh
+
+#Region "Control_FormSchedule_FormPosition_Load"
+
+    ''' <summary>
+    ''' Returns the schedule window's state, position, size and splitter distance. A splitter
+    ''' distance never stored comes back as 0.
+    ''' </summary>
+    Public Function Control_FormSchedule_FormPosition_Load(ByVal FormName As String) As TypeC_FormSchedule_FormPosition_Load
+        Dim ctypCommon As New TypeC_FormSchedule_FormPosition_Load
+        Dim mtypCommon As New TypeM_CommonFormPosition_Load
+        Dim typSelectMstGeneral As New TypeM_SelectMstGeneral
+
+        ctypCommon.Status = CommonConst.Status_UnExpectedError
+        mtypCommon = Model_CommonFormPosition_Load(FormName)
+        If mtypCommon.Status = CommonConst.Status_SUCCESS Then
+        Else
+            Return ctypCommon
+        End If
+
+        '分割バーの位置
+        typSelectMstGeneral = Model_SelectMstGeneral(FormName, mC_FormPosition_SplitterDistance)
+        If typSelectMstGeneral.Status = 0 Then
+            ctypCommon.SplitterDistance = typSelectMstGeneral.Number1
+        ElseIf typSelectMstGeneral.Status = 1 Then
+            ctypCommon.SplitterDistance = 0
+        Else
+            Return ctypCommon
+        End If
+
+        '戻り値
+        ctypCommon.WindowState = mtypCommon.WindowState
+        ctypCommon.Left = mtypCommon.Left
+        ctypCommon.Top = mtypCommon.Top
+        ctypCommon.Width = mtypCommon.Width
+        ctypCommon.Height = mtypCommon.Height
+
+        ctypCommon.Status = CommonConst.Status_SUCCESS
+        Return ctypCommon
+
+    End Function
+
+#End Region ' Control_FormSchedule_FormPosition_Load
+
+#Region "Control_FormSchedule_FormPosition_Save"
+
+    ''' <summary>
+    ''' Stores the schedule window's geometry and splitter distance in one transaction.
+    ''' </summary>
+    Public Function Control_FormSchedule_FormPosition_Save(ByVal typArg As TypeC_FormSchedule_FormPosition_Save) As TypeC_Common
+        Dim ctypCommon As New TypeC_Common
+        Dim typFormPosition_Save As New TypeM_CommonFormPosition_Save
+        Dim typMstGeneral_N1 As New TypeM_CommonMstGeneral_N1
+
+        ctypCommon.Status = CommonConst.Status_UnExpectedError
+
+        'トランザクション開始
+        gadoTransaction = gadoConnection.BeginTransaction
+
+        'フォームの位置を記録する
+        typFormPosition_Save.FormName = typArg.FormName
+        typFormPosition_Save.WindowState = typArg.WindowState
+        typFormPosition_Save.Left = typArg.Left
+        typFormPosition_Save.Top = typArg.Top
+        typFormPosition_Save.Width = typArg.Width
+        typFormPosition_Save.Height = typArg.Height
+        Model_CommonFormPosition_Save(typFormPosition_Save)
+
+        '分割バーの位置を記録する
+        typMstGeneral_N1.GeneralCode = typArg.FormName
+        typMstGeneral_N1.Id = mC_FormPosition_SplitterDistance
+        typMstGeneral_N1.Number1 = typArg.SplitterDistance
+        Model_CommonMstGeneral_N1(typMstGeneral_N1)
+
+        'コミット
+        Try
+            gadoTransaction.Commit()
+            gadoTransaction.Dispose()
+        Catch ex As Exception
+            Return ctypCommon
+        End Try
+
+        ctypCommon.Status = CommonConst.Status_SUCCESS
+        Return ctypCommon
+
+    End Function
+
+#End Region ' Control_FormSchedule_FormPosition_Save
+
 #Region "Control_FormMstGoodsDetails_AssistItem2"
 
     ''' <summary>

@@ -4,15 +4,6 @@ Imports System.Collections
 Partial Module ModuleControl
 
 #Region "店舗一覧画面で使う構造体"
-    ''' <summary>
-    ''' Input to Control_FormMstShopDetails_OK. A ShopId of 0 means a new shop, and any other value
-    ''' is the id of an existing shop to update.
-    ''' </summary>
-    Structure TypeC_FormMstShopDetails_OK
-        Dim ShopId As Integer
-        Dim Name As String
-        Dim Comment As String
-    End Structure
 #End Region
 
 #Region "店舗一覧画面で使う機能"
@@ -78,48 +69,6 @@ Partial Module ModuleControl
 #End Region
 
 #Region "勘定マスタの詳細画面で使う"
-    ''' <summary>
-    ''' Result of Control_FormMstAccountDetails_Load. Each Assist pair holds dropdown keys and names
-    ''' that match by index, for example AssistDebitAccountId(i) and AssistDebitAccountName(i).
-    ''' </summary>
-    Structure TypeC_FormMstAccountDetails_Load
-        Dim AccountId As Integer
-        Dim AssetsId As Integer
-        Dim AccountName As String
-        Dim AccountKbn As Integer
-        Dim CurrencyId As Integer
-        Dim AccountAmount As Decimal
-
-        Dim Comment As String
-        Dim ChartFlag As Boolean
-        Dim AutoKbn As Boolean
-        Dim CloseDay As Integer
-
-        Dim DebitAccountId As Integer
-        Dim DebitMonth As Integer
-        Dim DebitDay As Integer
-        Dim DebitHoliday As Integer
-
-
-        Dim AssistAccountKbn As ArrayList
-        Dim AssistAccountKbnName As ArrayList
-        Dim AssistCurrencyKey As ArrayList
-        Dim AssistCurrencyName As ArrayList
-        Dim AssistCloseDay As ArrayList
-        Dim AssistCloseDayName As ArrayList
-
-        Dim AssistDebitAccountId As ArrayList
-        Dim AssistDebitAccountName As ArrayList
-        Dim AssistDebitCurrencyId As ArrayList
-        Dim AssistDebitMonthKey As ArrayList
-        Dim AssistDebitMonthName As ArrayList
-        Dim AssistDebitDay As ArrayList
-        Dim AssistDebitDayName As ArrayList
-        Dim AssistDebitHolidayKey As ArrayList
-        Dim AssistDebitHolidayName As ArrayList
-
-        Dim Status As Integer
-    End Structure
 #End Region
 
 #Region "勘定マスタの詳細画面で使う"
@@ -291,17 +240,6 @@ Partial Module ModuleControl
 #End Region
 
 #Region "項目マスタの詳細画面で使う"
-    ''' <summary>
-    ''' Result of Control_FormMstItem1Details_Load. It stays at default values for a new item.
-    ''' </summary>
-    Structure TypeC_FormMstItem1Details_Load
-        Dim ItemId As Integer
-        Dim ItemName As String
-        Dim ItemComment As String
-        Dim ItemBalanceKbn As Integer
-        Dim ItemChartFlag As Boolean
-        Dim Status As Integer
-    End Structure
 #End Region
 
 #Region "項目マスタの詳細画面で使う"
@@ -341,15 +279,6 @@ Partial Module ModuleControl
 #End Region
 
 #Region "項目２マスタの詳細画面で使う"
-    Structure TypeC_FormMstItem2Details_Load
-        Dim Item2Id As Integer
-        Dim Item2Name As String
-        Dim Item2Comment As String
-        Dim Item2ChartFlag As Boolean
-        Dim AssistItem1IdList As ArrayList
-        Dim AssistItem1NameList As ArrayList
-        Dim Status As Integer
-    End Structure
 #End Region
 
 #Region "項目２マスタの詳細画面で使う"

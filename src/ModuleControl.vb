@@ -5,6 +5,17 @@ Imports NormeTor.ModulePublic
 Partial Module ModuleControl
 #Region "定数"
 
+
+#Region "処理結果ステータス"
+    Public Const C_STATUS_0 As Integer = 0                      '正常
+    Public Const C_STATUS_1 As Integer = 1                      'フォルダなし／該当なし
+    Public Const C_STATUS_2 As Integer = 2                      'ファイルなし
+    Public Const C_STATUS_9 As Integer = 9                      '異常
+
+    Public Const C_DEL_0 As Integer = 0                         '区分：0
+    Public Const C_DATABASE_PASSWORD_RELEASE As String = gC_DBPassword    'データベースパスワード
+#End Region
+
 #Region "フォーム位置情報"
     ' F001 : frmMainMenu
     ' F002 : frmInput

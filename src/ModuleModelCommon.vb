@@ -5,6 +5,10 @@
 ''' </summary>
 Module ModuleModelCommon
 
+    '処理結果ステータス
+    Public Const C_RETURN_OK As Integer = 0                     '正常
+    Public Const C_RETURN_NG As Integer = 9                     '異常
+
     'フォーム表示位置：Key
     Private Const mC_FormPosition_WindowState As Integer = 100  '表示状態
     ''' <summary>

@@ -6,6 +6,12 @@
 ''' </summary>
 Module ModuleModelDelete
 
+    '処理結果ステータス
+    Public Enum ENM_S_Status
+        Normal = 0                                              '正常
+        Procecing = 9                                           '処理中（異常終了）
+    End Enum
+
     ''' <summary>
     ''' Deletes every row of MSTACCOUNT. Status starts as Procecing and becomes Normal only after
     ''' the statement runs without an exception. On any exception the exception is dropped and

@@ -8,10 +8,6 @@ Partial Module ModuleModelSelect
 #End Region
 
 #Region " TRNCALENDAR(カレンダートラン) "
-    Public Structure TypeM_SelectMaxIdTrnCalendar
-        Public Status As Integer
-        Public Id As Integer
-    End Structure
 #End Region
 
 #Region " TRNITEM2ACCOUNT(科目-口座移動) "
@@ -54,12 +50,6 @@ Partial Module ModuleModelSelect
         Public Month11 As Integer
         Public Month12 As Integer
         Public ShowOrder As Integer
-    End Structure
-
-    Public Structure TypeM_SelectMaxIdTrnAutoInput
-        Public Status As Integer
-        Public Id As Integer
-        Public Showorder As Integer
     End Structure
 
     Public Structure TypeM_SelectDataCountAutoInput_Account
@@ -117,12 +107,6 @@ Partial Module ModuleModelSelect
         Public ShowOrder As Integer
     End Structure
 
-    Public Structure TypeM_SelectMaxIdTrnAutoInputMove
-        Public Status As Integer
-        Public Id As Integer
-        Public Showorder As Integer
-    End Structure
-
     Public Structure TypeM_SelectDataCountAutoInputMove_Account
         Public Status As Integer
         Public Count As Integer
@@ -130,36 +114,10 @@ Partial Module ModuleModelSelect
 #End Region
 
 #Region " VIEWOPERATION(残高ビュー) "
-    Public Structure TypeM_SelectAccountBalance
-        Public Status As Integer
-        Public Amount As Decimal
-    End Structure
 
-    Public Structure TypeM_SelectAssetsBalanceSum
-        Public Status As Integer
-        Public Amount As Decimal
-        Public AmountJPY As Decimal
-    End Structure
 #End Region
 
 #Region " VIEWOPERATIONLIST(収支内訳表ビュー) "
-    ''' <summary>
-    ''' Copying this structure copies only the ArrayList references, so every copy shares the same
-    ''' lists. A caller must create each list before adding to it, because a new structure leaves
-    ''' them as Nothing.
-    ''' </summary>
-    Public Structure TypeM_SelectBalanceList
-        Public Status As Integer
-        Public DataKbn As ArrayList
-        Public BalanceKbn As ArrayList
-        Public Item1Id As ArrayList
-        Public Item2Id As ArrayList
-        Public Item1Name As ArrayList
-        Public Item2Name As ArrayList
-        Public AccountId As ArrayList
-        Public Amount As ArrayList
-        Public Expand As ArrayList
-    End Structure
 
     Public Structure TypeM_SelectBalanceSumList
         Public Status As Integer
@@ -272,21 +230,6 @@ Partial Module ModuleModelSelect
         Public AmountJPY As Decimal
     End Structure
 
-    Public Structure TypeM_SelectAccountList
-        Public Status As Integer
-        Public Id As ArrayList
-        Public AccountName As ArrayList
-        Public AssetsName As ArrayList
-        Public CurrencyId As ArrayList
-        Public AccountKbn As ArrayList
-        Public CloseDay As ArrayList
-        Public DebitMonth As ArrayList
-        Public DebitDay As ArrayList
-        Public HolidayKbn As ArrayList
-        Public AutoInputKbn As ArrayList
-        Public ChartFlag As ArrayList
-    End Structure
-
     Public Structure TypeM_SelectMaxIdMstAccount
         Public Status As Integer
         Public Id As Integer
@@ -332,12 +275,6 @@ Partial Module ModuleModelSelect
         Public ItemChartFlag As ArrayList
     End Structure
 
-    Public Structure TypeM_SelectMaxIdMstItem1
-        Public Status As Integer
-        Public Id As Integer
-        Public Showorder As Integer
-    End Structure
-
     Public Structure TypeM_SelectDataCount_Item1
         Public Status As Integer
         Public Count As Integer
@@ -378,18 +315,6 @@ Partial Module ModuleModelSelect
         Public Item2Name As ArrayList
     End Structure
 
-    Public Structure TypeM_SelectMaxIdMstItem2
-        Public Status As Integer
-        Public Id As Integer
-        Public Showorder As Integer
-    End Structure
-
-    Public Structure TypeM_SelectMaxItem2IdMstItem2
-        Public Status As Integer
-        Public Id As Integer
-        Public ShowOrderby As Integer
-    End Structure
-
     Public Structure TypeM_SelectDataCount_Item2
         Public Status As Integer
         Public Count As Integer
@@ -414,17 +339,6 @@ Partial Module ModuleModelSelect
         Public ShopName As ArrayList
         Public ShowOrder As ArrayList
         Public ShopComment As ArrayList
-    End Structure
-
-    Public Structure TypeM_SelectShopNameSelect
-        Public Status As Integer
-        Public Id As Integer
-    End Structure
-
-    Public Structure TypeM_SelectMaxIdMstShop
-        Public Status As Integer
-        Public Id As Integer
-        Public ShowOrder As Integer
     End Structure
 
     Public Structure TypeM_SelectDataCount_Shop
@@ -458,14 +372,6 @@ Partial Module ModuleModelSelect
         Public ShowOrder As ArrayList
     End Structure
 
-    Public Structure TypeM_SelectGoodsNameSelect
-        Public Status As Integer
-        Public Id As Integer
-        Public HighAmount As Decimal
-        Public BottomAmount As Decimal
-        Public Amount As Decimal
-    End Structure
-
     Public Structure TypeM_SelectMaxIdMstGoods
         Public Status As Integer
         Public Id As Integer
@@ -490,18 +396,6 @@ Partial Module ModuleModelSelect
         Public String1 As String
         Public String2 As String
         Public String3 As String
-    End Structure
-
-    Public Structure TypeM_SelectMstGeneralList
-        Public Status As Integer
-        Public Id As ArrayList
-        Public Name As ArrayList
-        Public Number1 As ArrayList
-        Public Number2 As ArrayList
-        Public Number3 As ArrayList
-        Public String1 As ArrayList
-        Public String2 As ArrayList
-        Public String3 As ArrayList
     End Structure
 
     Public Structure TypeM_SelectMstGeneral_HolidayList
@@ -552,24 +446,9 @@ Partial Module ModuleModelSelect
         Public InputAccountKbn As ArrayList
     End Structure
 
-    Public Structure TypeM_SelectMaxIdTrnBalance
-        Public Status As Integer
-        Public Id As Integer
-    End Structure
 #End Region
 
 #Region " TRNINPUTMOVE(入力(口座間移動)トラン) "
-    Public Structure TypeM_SelectInputMoveList
-        Public Status As Integer
-        Public InputMoveId As ArrayList
-        Public InputMoveDate As ArrayList
-        Public InputMoveAccountFrom As ArrayList
-        Public InputMoveAccountTo As ArrayList
-        Public InputMoveAmountFrom As ArrayList
-        Public InputMoveAmountTo As ArrayList
-        Public InputMoveAutoInput As ArrayList
-        Public InputMoveComment As ArrayList
-    End Structure
 
     Public Structure TypeM_SelectMoveSearch_List
         Public Status As Integer

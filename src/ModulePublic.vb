@@ -827,7 +827,7 @@ Module ModulePublic
             dat_base0 = gdatFncMonthLastDate(BaseDate)
         Else
             ' A purchase made on the closing day itself still counts toward this month's closing.
-            If Day(BaseDate) <= CloseDay Then
+            If DateAndTime.Day(BaseDate) <= CloseDay Then
                 ' IsDate is checked before CDate so that a day the month lacks, such as 4/31, does
                 ' not throw. Such a day falls back to gdatFncMonthLastDate instead.
                 If IsDate(Year(BaseDate) & "/" & Month(BaseDate) & "/" & CloseDay) = True Then
@@ -839,10 +839,10 @@ Module ModulePublic
                 If IsDate(Year(DateAdd(DateInterval.Month, 1, BaseDate)) & "/" & Month(DateAdd(DateInterval.Month, 1, BaseDate)) & "/" & CloseDay) = True Then
                     dat_base0 = CDate(Year(DateAdd(DateInterval.Month, 1, BaseDate)) & "/" & Month(DateAdd(DateInterval.Month, 1, BaseDate)) & "/" & CloseDay)
                 Else
-                    ' This branch is reached only when Day(BaseDate) > CloseDay and CloseDay does
+                    ' This branch is reached only when DateAndTime.Day(BaseDate) > CloseDay and CloseDay does
                     ' not exist in the next month. DateAdd then clamps to that month's last day.
                     ' Example: BaseDate 2023/01/31 with CloseDay 30 gives 2023/02/28.
-                    dat_base0 = CDate(Year(DateAdd(DateInterval.Month, 1, BaseDate)) & "/" & Month(DateAdd(DateInterval.Month, 1, BaseDate)) & "/" & Day(DateAdd(DateInterval.Month, 1, BaseDate)))
+                    dat_base0 = CDate(Year(DateAdd(DateInterval.Month, 1, BaseDate)) & "/" & Month(DateAdd(DateInterval.Month, 1, BaseDate)) & "/" & DateAndTime.Day(DateAdd(DateInterval.Month, 1, BaseDate)))
                 End If
             End If
         End If
@@ -1460,12 +1460,12 @@ Module ModulePublic
             ' through to the Monday rule after the Select.
             Case 1
                 '元日
-                If Day(BaseDate) = 1 Then
+                If DateAndTime.Day(BaseDate) = 1 Then
                     Return True
                 End If
                 '成人の日
                 If Year(BaseDate) < 2000 Then
-                    If Day(BaseDate) = 15 Then
+                    If DateAndTime.Day(BaseDate) = 15 Then
                         Return True
                     End If
                 Else
@@ -1477,33 +1477,33 @@ Module ModulePublic
                 End If
             Case 2
                 '建国記念日
-                If Day(BaseDate) = 11 Then
+                If DateAndTime.Day(BaseDate) = 11 Then
                     Return True
                 End If
 
             Case 3
                 '春分の日
-                If Day(BaseDate) = Int(20.8431 + 0.242194 * (Year(BaseDate) - 1980) - Int((Year(BaseDate) - 1980) / 4)) Then
+                If DateAndTime.Day(BaseDate) = Int(20.8431 + 0.242194 * (Year(BaseDate) - 1980) - Int((Year(BaseDate) - 1980) / 4)) Then
                     Return True
                 End If
 
             Case 4
                 '昭和の日
-                If Day(BaseDate) = 29 Then
+                If DateAndTime.Day(BaseDate) = 29 Then
                     Return True
                 End If
 
             Case 5
                 '憲法記念日
-                If Day(BaseDate) = 3 Then
+                If DateAndTime.Day(BaseDate) = 3 Then
                     Return True
                 End If
                 'こどもの日
-                If Day(BaseDate) = 5 Then
+                If DateAndTime.Day(BaseDate) = 5 Then
                     Return True
                 End If
                 '振替休日
-                If Day(BaseDate) = 6 Then
+                If DateAndTime.Day(BaseDate) = 6 Then
                     ' May 6 on a Monday is already caught by the Monday rule at the end. Tuesday
                     ' and Wednesday need this case because the day before is a weekday holiday,
                     ' not a Sunday.
@@ -1515,7 +1515,7 @@ Module ModulePublic
                 End If
                 'みどりの日
                 If Year(BaseDate) > 1988 Then
-                    If Day(BaseDate) = 4 Then
+                    If DateAndTime.Day(BaseDate) = 4 Then
                         Return True
                     End If
                 End If
@@ -1525,7 +1525,7 @@ Module ModulePublic
             Case 7
                 '海の日
                 If Year(BaseDate) >= 1996 And Year(BaseDate) <= 2002 Then
-                    If Day(BaseDate) = 20 Then
+                    If DateAndTime.Day(BaseDate) = 20 Then
                         Return True
                     End If
                 ElseIf Year(BaseDate) >= 2003 Then
@@ -1539,7 +1539,7 @@ Module ModulePublic
             Case 9
                 '敬老の日
                 If Year(BaseDate) >= 1966 And Year(BaseDate) <= 2002 Then
-                    If Day(BaseDate) = 15 Then
+                    If DateAndTime.Day(BaseDate) = 15 Then
                         Return True
                     End If
                 ElseIf Year(BaseDate) >= 2003 Then
@@ -1548,14 +1548,14 @@ Module ModulePublic
                     End If
                 End If
                 '秋分の日
-                If Day(BaseDate) = Int(23.2488 + 0.242194 * (Year(BaseDate) - 1980) - Int((Year(BaseDate) - 1980) / 4)) Then
+                If DateAndTime.Day(BaseDate) = Int(23.2488 + 0.242194 * (Year(BaseDate) - 1980) - Int((Year(BaseDate) - 1980) / 4)) Then
                     Return True
                 End If
 
             Case 10
                 '体育の日
                 If Year(BaseDate) >= 1966 And Year(BaseDate) <= 1999 Then
-                    If Day(BaseDate) = 10 Then
+                    If DateAndTime.Day(BaseDate) = 10 Then
                         Return True
                     End If
                 ElseIf Year(BaseDate) >= 2000 Then
@@ -1566,17 +1566,17 @@ Module ModulePublic
 
             Case 11
                 '文化の日
-                If Day(BaseDate) = 3 Then
+                If DateAndTime.Day(BaseDate) = 3 Then
                     Return True
                 End If
                 '勤労感謝の日
-                If Day(BaseDate) = 23 Then
+                If DateAndTime.Day(BaseDate) = 23 Then
                     Return True
                 End If
 
             Case 12
                 '天皇誕生日
-                If Day(BaseDate) = 23 Then
+                If DateAndTime.Day(BaseDate) = 23 Then
                     Return True
                 End If
         End Select
@@ -1610,12 +1610,12 @@ Module ModulePublic
         Select Case Month(BaseDate)
             Case 1
                 '元日
-                If Day(BaseDate) = 1 Then
+                If DateAndTime.Day(BaseDate) = 1 Then
                     Return "元日"
                 End If
                 '成人の日
                 If Year(BaseDate) < 2000 Then
-                    If Day(BaseDate) = 15 Then
+                    If DateAndTime.Day(BaseDate) = 15 Then
                         Return "成人の日"
                     End If
                 Else
@@ -1625,32 +1625,32 @@ Module ModulePublic
                 End If
             Case 2
                 '建国記念日
-                If Day(BaseDate) = 11 Then
+                If DateAndTime.Day(BaseDate) = 11 Then
                     Return "建国記念の日"
                 End If
 
             Case 3
                 '春分の日
-                If Day(BaseDate) = Int(20.8431 + 0.242194 * (Year(BaseDate) - 1980) - Int((Year(BaseDate) - 1980) / 4)) Then
+                If DateAndTime.Day(BaseDate) = Int(20.8431 + 0.242194 * (Year(BaseDate) - 1980) - Int((Year(BaseDate) - 1980) / 4)) Then
                     Return "春分の日"
                 End If
 
             Case 4
                 '昭和の日
-                If Day(BaseDate) = 29 Then
+                If DateAndTime.Day(BaseDate) = 29 Then
                     Return "昭和の日"
                 End If
 
             Case 5
                 '憲法記念日
-                If Day(BaseDate) = 3 Then
+                If DateAndTime.Day(BaseDate) = 3 Then
                     Return "憲法記念日"
                 End If
                 'こどもの日
-                If Day(BaseDate) = 5 Then
+                If DateAndTime.Day(BaseDate) = 5 Then
                     Return "こどもの日"
                 End If
-                If Day(BaseDate) = 6 Then
+                If DateAndTime.Day(BaseDate) = 6 Then
                     If Year(BaseDate) >= 2007 Then
                         If Weekday(BaseDate) = vbTuesday Or Weekday(BaseDate) = vbWednesday Then
                             Return "振替休日"
@@ -1659,7 +1659,7 @@ Module ModulePublic
                 End If
                 'みどりの日
                 If Year(BaseDate) > 1988 Then
-                    If Day(BaseDate) = 4 Then
+                    If DateAndTime.Day(BaseDate) = 4 Then
                         Return "みどりの日"
                     End If
                 End If
@@ -1669,7 +1669,7 @@ Module ModulePublic
             Case 7
                 '海の日
                 If Year(BaseDate) >= 1996 And Year(BaseDate) <= 2002 Then
-                    If Day(BaseDate) = 20 Then
+                    If DateAndTime.Day(BaseDate) = 20 Then
                         Return "海の日"
                     End If
                 ElseIf Year(BaseDate) >= 2003 Then
@@ -1683,7 +1683,7 @@ Module ModulePublic
             Case 9
                 '敬老の日
                 If Year(BaseDate) >= 1966 And Year(BaseDate) <= 2002 Then
-                    If Day(BaseDate) = 15 Then
+                    If DateAndTime.Day(BaseDate) = 15 Then
                         Return "敬老の日"
 
                     End If
@@ -1694,14 +1694,14 @@ Module ModulePublic
                     End If
                 End If
                 '秋分の日
-                If Day(BaseDate) = Int(23.2488 + 0.242194 * (Year(BaseDate) - 1980) - Int((Year(BaseDate) - 1980) / 4)) Then
+                If DateAndTime.Day(BaseDate) = Int(23.2488 + 0.242194 * (Year(BaseDate) - 1980) - Int((Year(BaseDate) - 1980) / 4)) Then
                     Return "秋分の日"
                 End If
 
             Case 10
                 '体育の日
                 If Year(BaseDate) >= 1966 And Year(BaseDate) <= 1999 Then
-                    If Day(BaseDate) = 10 Then
+                    If DateAndTime.Day(BaseDate) = 10 Then
                         Return "体育の日"
                     End If
                 ElseIf Year(BaseDate) >= 2000 Then
@@ -1712,17 +1712,17 @@ Module ModulePublic
 
             Case 11
                 '文化の日
-                If Day(BaseDate) = 3 Then
+                If DateAndTime.Day(BaseDate) = 3 Then
                     Return "文化の日"
                 End If
                 '勤労感謝の日
-                If Day(BaseDate) = 23 Then
+                If DateAndTime.Day(BaseDate) = 23 Then
                     Return "勤労感謝の日"
                 End If
 
             Case 12
                 '天皇誕生日
-                If Day(BaseDate) = 23 Then
+                If DateAndTime.Day(BaseDate) = 23 Then
                     Return "天皇誕生日"
                 End If
         End Select
@@ -1740,7 +1740,7 @@ Module ModulePublic
         ' User holidays match only on exact month and day. HolidayMonth, HolidayDay and
         ' HolidayName must hold the same number of items.
         For i_0 = 0 To gtypCommonSetting.HolidayMonth.Count - 1
-            If gtypCommonSetting.HolidayMonth(i_0) = Month(BaseDate) And gtypCommonSetting.HolidayDay(i_0) = Day(BaseDate) Then
+            If gtypCommonSetting.HolidayMonth(i_0) = Month(BaseDate) And gtypCommonSetting.HolidayDay(i_0) = DateAndTime.Day(BaseDate) Then
                 Return CStr(gtypCommonSetting.HolidayName(i_0))
             End If
         Next
@@ -1760,7 +1760,7 @@ Module ModulePublic
         ' 返却：　週index
         ' 備考：
 
-        Return CInt((Day(CDate(BaseDate)) - 1) \ 7 + 1)
+        Return CInt((DateAndTime.Day(CDate(BaseDate)) - 1) \ 7 + 1)
 
     End Function
 
