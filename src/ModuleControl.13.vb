@@ -1047,10 +1047,35 @@ Partial Module ModuleControl
         Return typFrmArg
     End Function
 
-    'PLACEHOLDER: being written (issue 3)
+    ''--------------------------------------------------------------------------------
+    ''　機能：初期設定[FormStartup]画面のOK時の処理
+    ''　　　　開いているデータベースを、選んだ費目（カテゴリ）の初期データで置き換える
+    ''　引数：Standard   True:標準（LifeData_1.mdb） False:家計調査形式（LifeData_2.mdb）
+    ''　戻値：TypeC_Common共通アーギュメント（Status 0:正常 9:異常）
+    ''--------------------------------------------------------------------------------
     Public Function Control_FormStartup_Ok(ByVal Standard As Boolean) As TypeC_Common
         Dim typReturn As New TypeC_Common
-        typReturn.Status = 9
+        Dim strFileName As String
+
+        typReturn.Status = Status_9_Complete
+
+        ' The template books sit beside the program and already carry INITIALIZE 1, so the
+        ' FormMain_Load that runs next (and opens the connection again) finds the book set up.
+        If Standard = True Then
+            strFileName = gC_DataBaseFileName_Standard
+        Else
+            strFileName = gC_DataBaseFileName_Formal
+        End If
+
+        ' The file can be replaced only while it is closed. All current data is discarded (Q103).
+        Model_CommonConnectionClose()
+        If Model_CommonDatabaseRestore(System.IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location) & "\" & strFileName).Status <> Status_0_Normal Then
+            ' The book is left as it was; open it again so that the program can go on with it.
+            Model_CommonConnectionOpenPassword(gC_DBPassword, False)
+            Return typReturn
+        End If
+
+        typReturn.Status = Status_0_Normal
         Return typReturn
     End Function
 
