@@ -28,7 +28,7 @@ Public Class FormDbSelect
     Private Sub FormDbSelect_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         '多重起動禁止処理
-        If UBound(System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess.ProcessName)) > 0 Then
+        If UBound(System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess.ProcessName)) > 0 OrElse mbooFncMonoCopyRunning() Then
             ' GetProcessesByName also returns this process, so UBound above 0 means another
             ' process with the same name is running. The program then ends before any book data is
             ' loaded.
@@ -101,6 +101,40 @@ Public Class FormDbSelect
         End If
 
     End Sub
+
+    '------------------------------------------------------------------------------------------------------------------------------
+    ' ( Function ) 多重起動の確認（Mono）
+    '------------------------------------------------------------------------------------------------------------------------------
+    ''' <summary>
+    ''' Under Mono only this process is named after its exe: every other Mono program's process is
+    ''' named after the runtime ("mono-sgen"), so the name check above never finds another copy. True
+    ''' when another Mono process has this exe's file name among its arguments (/proc/[id]/cmdline)
+    ''' and the same HOME (/proc/[id]/environ), that is, keeps its books in the same folder.
+    ''' </summary>
+    Private Function mbooFncMonoCopyRunning() As Boolean
+
+        Dim strExe As String = System.IO.Path.GetFileName(System.Reflection.Assembly.GetExecutingAssembly().Location)
+        Dim strHome As String = "HOME=" & Environment.GetEnvironmentVariable("HOME")
+
+        If Type.GetType("Mono.Runtime") Is Nothing Then
+            Return False
+        End If
+
+        For Each prc As Process In Process.GetProcesses()
+            Try
+                If prc.Id <> Process.GetCurrentProcess.Id AndAlso prc.ProcessName.StartsWith("mono") AndAlso _
+                   Array.Exists(System.IO.File.ReadAllText("/proc/" & prc.Id & "/cmdline").Split(ChrW(0)), Function(strArg) System.IO.Path.GetFileName(strArg) = strExe) AndAlso _
+                   Array.IndexOf(System.IO.File.ReadAllText("/proc/" & prc.Id & "/environ").Split(ChrW(0)), strHome) >= 0 Then
+                    Return True
+                End If
+            Catch ex As Exception
+                ' The process has ended meanwhile, or its /proc files can't be read.
+            End Try
+        Next
+
+        Return False
+
+    End Function
 
     '------------------------------------------------------------------------------------------------------------------------------
     ' ( Sub ) 

@@ -606,8 +606,8 @@ Partial Module ModuleControl
                 ' The backup is deleted only after a successful restore, and only after its
                 ' connection has been closed above. It goes to the recycle bin, and Windows
                 ' shows a dialog only on error. If the delete throws, status 9 is returned
-                ' even though the restore has already finished.
-                My.Computer.FileSystem.DeleteFile(strBackupFullPath, _
+                ' even though the restore has already finished. (Mono: see Model_XML_DatabaseDelete.)
+                Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(strBackupFullPath, _
                     Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, _
             Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
             Catch ex As Exception

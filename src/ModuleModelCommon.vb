@@ -78,48 +78,64 @@ Module ModuleModelCommon
         ' without clashing with rows already present.
         If typSelect.Status = C_RETURN_OK Then
         Else
+            gadoTransaction.Rollback()
+            gadoTransaction.Dispose()
             Return typReturn
         End If
 
         typSelect = Model_DeleteALL_MstAssets_AccountId()
         If typSelect.Status = C_RETURN_OK Then
         Else
+            gadoTransaction.Rollback()
+            gadoTransaction.Dispose()
             Return typReturn
         End If
 
         typSelect = Model_DeleteALL_MstGeneral()
         If typSelect.Status = C_RETURN_OK Then
         Else
+            gadoTransaction.Rollback()
+            gadoTransaction.Dispose()
             Return typReturn
         End If
 
         typSelect = Model_DeleteALL_MstGoods()
         If typSelect.Status = C_RETURN_OK Then
         Else
+            gadoTransaction.Rollback()
+            gadoTransaction.Dispose()
             Return typReturn
         End If
 
         typSelect = Model_DeleteALL_MstItem1()
         If typSelect.Status = C_RETURN_OK Then
         Else
+            gadoTransaction.Rollback()
+            gadoTransaction.Dispose()
             Return typReturn
         End If
 
         typSelect = Model_DeleteALL_MstItem2()
         If typSelect.Status = C_RETURN_OK Then
         Else
+            gadoTransaction.Rollback()
+            gadoTransaction.Dispose()
             Return typReturn
         End If
 
         typSelect = Model_DeleteALL_TrnBalance()
         If typSelect.Status = C_RETURN_OK Then
         Else
+            gadoTransaction.Rollback()
+            gadoTransaction.Dispose()
             Return typReturn
         End If
 
         typSelect = Model_DeleteALL_TrnBudget()
         If typSelect.Status = C_RETURN_OK Then
         Else
+            gadoTransaction.Rollback()
+            gadoTransaction.Dispose()
             Return typReturn
         End If
 
@@ -170,7 +186,11 @@ Module ModuleModelCommon
             typInsertMstAssets.AccountId = adoBackUpDataReader.Item("ACCOUNTID") '勘定科目ID
             typInsertMstAssets.AssetsName = adoBackUpDataReader.Item("ASSETSNM") '資産名
             typInsertMstAssets.AssetsKbn = adoBackUpDataReader.Item("ASSETSKBN") '資産区分
-            typInsertMstAssets.CurrencyId = adoBackUpDataReader.Item("CURRENCYID") '通貨ID
+            ' Books before version 5 have no CURRENCYID column; the version 5 step below gives
+            ' their assets currency 0.
+            If BackUpDBVersion >= 5 Then
+                typInsertMstAssets.CurrencyId = adoBackUpDataReader.Item("CURRENCYID") '通貨ID
+            End If
             typInsertMstAssets.Quantity = adoBackUpDataReader.Item("QUANTITY") '数量
             typInsertMstAssets.Amount = adoBackUpDataReader.Item("AMOUNT") '金額
             typInsertMstAssets.StockCode = adoBackUpDataReader.Item("STOCKCODE") '銘柄コード
@@ -388,11 +408,15 @@ Module ModuleModelCommon
             typSelect = Model_DeleteALL_TrnAutoInput()
             If typSelect.Status = C_RETURN_OK Then
             Else
+                gadoTransaction.Rollback()
+                gadoTransaction.Dispose()
                 Return typReturn
             End If
             typSelect = Model_DeleteALL_TrnAutoInputMove()
             If typSelect.Status = C_RETURN_OK Then
             Else
+                gadoTransaction.Rollback()
+                gadoTransaction.Dispose()
                 Return typReturn
             End If
         Else
@@ -400,11 +424,15 @@ Module ModuleModelCommon
             typSelect = Model_DeleteALL_TrnAutoInput()
             If typSelect.Status = C_RETURN_OK Then
             Else
+                gadoTransaction.Rollback()
+                gadoTransaction.Dispose()
                 Return typReturn
             End If
             typSelect = Model_DeleteALL_TrnAutoInputMove()
             If typSelect.Status = C_RETURN_OK Then
             Else
+                gadoTransaction.Rollback()
+                gadoTransaction.Dispose()
                 Return typReturn
             End If
             ' From version 2 on, scheduled entries and scheduled moves are copied as stored, once
@@ -557,6 +585,8 @@ Module ModuleModelCommon
             ' Backups before version 4 have no calendar data, so the live table is only emptied.
             If typSelect.Status = C_RETURN_OK Then
             Else
+                gadoTransaction.Rollback()
+                gadoTransaction.Dispose()
                 Return typReturn
             End If
         Else
@@ -564,6 +594,8 @@ Module ModuleModelCommon
             typSelect = Model_DeleteALL_TrnCalendar()
             If typSelect.Status = C_RETURN_OK Then
             Else
+                gadoTransaction.Rollback()
+                gadoTransaction.Dispose()
                 Return typReturn
             End If
             strSQL.Remove(0, strSQL.Length)
@@ -600,6 +632,8 @@ Module ModuleModelCommon
             ' added under CURRENCYID.
             If typSelect.Status = C_RETURN_OK Then
             Else
+                gadoTransaction.Rollback()
+                gadoTransaction.Dispose()
                 Return typReturn
             End If
             typInsertMstGeneral.GeneralCode = "CURRENCYID"
@@ -802,6 +836,8 @@ Module ModuleModelCommon
             typSelect = Model_DeleteALL_TrnCurrency()
             If typSelect.Status = C_RETURN_OK Then
             Else
+                gadoTransaction.Rollback()
+                gadoTransaction.Dispose()
                 Return typReturn
             End If
             ' From version 5 on, the exchange rates are copied exactly as stored.
@@ -836,6 +872,8 @@ Module ModuleModelCommon
             typSelect = Model_DeleteALL_MstShop()
             If typSelect.Status = C_RETURN_OK Then
             Else
+                gadoTransaction.Rollback()
+                gadoTransaction.Dispose()
                 Return typReturn
             End If
             ' Shops are read in SHOWORDER order in both branches.
@@ -874,6 +912,8 @@ Module ModuleModelCommon
             typSelect = Model_DeleteALL_MstShop()
             If typSelect.Status = C_RETURN_OK Then
             Else
+                gadoTransaction.Rollback()
+                gadoTransaction.Dispose()
                 Return typReturn
             End If
             strSQL.Remove(0, strSQL.Length)

@@ -102,8 +102,10 @@ Module ModuleModelXML
         typReturn.Status = 9
         Try
             ' The file goes to the Recycle Bin rather than being removed outright. An error dialog
-            ' or a cancel by the user ends as status 9.
-            My.Computer.FileSystem.DeleteFile(System.Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\NormeTor" & "\" & DeleteName & ".mdb", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+            ' or a cancel by the user ends as status 9. FileIO.FileSystem.DeleteFile is what
+            ' My.Computer.FileSystem.DeleteFile forwards to; Mono's My.Computer one deletes a folder
+            ' instead (so it throws), and Mono has no Recycle Bin: there the file is removed.
+            Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(System.Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\NormeTor" & "\" & DeleteName & ".mdb", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
         Catch ex As Exception
             Return typReturn
         End Try

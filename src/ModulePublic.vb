@@ -913,6 +913,9 @@ Module ModulePublic
         ' 備考：
 
         Dim invalidChars As Char() = System.IO.Path.GetInvalidFileNameChars()
+        ' Off Windows the list has only "/" and NUL, but the program joins its paths with "\" (read
+        ' as a separator under MONO_IOMAP), so "\" is refused as well.
+        invalidChars = invalidChars.Concat({"\"c}).ToArray()
 
         If arg.IndexOfAny(invalidChars) < 0 Then
             Return True

@@ -59,10 +59,10 @@ Namespace Global.System.Data.OleDb
         ''' <summary>
         ''' Begins a transaction; every command on this connection then runs in it, whichever
         ''' Transaction the command was given.
-        ''' A transaction still open here was left so by a failed job (e.g. Model_CommonRestore after a
-        ''' failed delete, Control_FormMstItem_OK's early exit): it is rolled back, so the book stays as
-        ''' it was before that job, and the new one begins. (Jet would throw here and every later job
-        ''' on the connection would fail; SQLite can't nest.)
+        ''' A transaction still open here was left so by a failed job (e.g. Control_FormMstItem_OK's
+        ''' early exit): it is rolled back, so the book stays as it was before that job, and the new
+        ''' one begins. (Jet would throw here and every later job on the connection would fail; SQLite
+        ''' can't nest.)
         ''' </summary>
         Public Function BeginTransaction() As OleDbTransaction
             If Sqlite Is Nothing Then
