@@ -30,7 +30,11 @@ Public Class CalendarCell
     Inherits DataGridViewTextBoxCell
 
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
-        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        ' Mono の DataGridViewTextBoxCell は編集コントロールを自分のテキストボックスに差し替えるので、
+        ' Mono では基底を呼ばない（配置と設定は Mono の DataGridView.BeginEdit が行う）
+        If Type.GetType("Mono.Runtime") Is Nothing Then
+            MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        End If
 
         Dim ctl As CalendarEditingControl = CType(DataGridView.EditingControl, CalendarEditingControl)
         If IsDate(Me.Value) Then
@@ -86,6 +90,9 @@ Class CalendarEditingControl
 
     Public Sub ApplyCellStyleToEditingControl(ByVal dataGridViewCellStyle As DataGridViewCellStyle) Implements IDataGridViewEditingControl.ApplyCellStyleToEditingControl
         Me.Font = dataGridViewCellStyle.Font
+        ' Mono の MonthCalendar は既定のフォントでは日付の升が文字より低く日付が描かれないため、
+        ' ドロップダウンには大きめのフォントを使う（Font を設定するとカレンダーのフォントも戻るので、その後で）
+        Me.CalendarFont = New Font("DejaVu Sans", 11.0!)
         Me.CalendarForeColor = dataGridViewCellStyle.ForeColor
         Me.CalendarMonthBackground = dataGridViewCellStyle.BackColor
     End Sub
@@ -144,7 +151,10 @@ Class CalendarEditingControl
     Protected Overrides Sub OnValueChanged(ByVal eventargs As EventArgs)
         ' セルの値が変わったことを DataGridView に通知する
         valueIsChanged = True
-        Me.EditingControlDataGridView.NotifyCurrentCellDirty(True)
+        ' Mono では InitializeEditingControl の後で DataGridView が渡される
+        If Me.EditingControlDataGridView IsNot Nothing Then
+            Me.EditingControlDataGridView.NotifyCurrentCellDirty(True)
+        End If
         MyBase.OnValueChanged(eventargs)
     End Sub
 

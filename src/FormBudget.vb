@@ -137,6 +137,8 @@ Public Class FormBudget
             Exit Sub
         End If
 
+        ' Mono の Rows.Add はセル値の設定で CellValueChanged を起こすので、行を作る間は処理しない
+        mbooDataGridViewMonth_CellValueChanged_Event = False
         With Type_FormBudget_MonthList
             ' Grid rows and both row lists are cleared together so their indexes stay aligned.
             DataGridViewMonth.Rows.Clear()
@@ -194,6 +196,7 @@ Public Class FormBudget
             Call gSubBalanceTableColoring(DataGridViewMonth, mobjTableRowBalanceKbn, Nothing)
 
         End With
+        mbooDataGridViewMonth_CellValueChanged_Event = True
 
     End Sub
     ''' <summary>
@@ -213,6 +216,7 @@ Public Class FormBudget
             Exit Sub
         End If
 
+        mbooDataGridViewYear_CellValueChanged_Event = False
         With Type_FormBudget_YearList
             DataGridViewYear.Rows.Clear()
             Dim intI As Integer
@@ -285,6 +289,7 @@ Public Class FormBudget
             Call gSubBalanceTableColoring(DataGridViewYear, mobjTableRowBalanceKbn, Nothing)
 
         End With
+        mbooDataGridViewYear_CellValueChanged_Event = True
 
     End Sub
 #Region "カラム設定"

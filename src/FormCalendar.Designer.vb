@@ -28,6 +28,8 @@ Partial Class FormCalendar
         'MonthCalendarMain
         '
         Me.MonthCalendarMain.BackColor = System.Drawing.Color.WhiteSmoke
+        ' Mono の MonthCalendar は既定のフォントでは日付の升が文字より低く、日付が描かれないため大きめのフォントにする
+        Me.MonthCalendarMain.Font = New System.Drawing.Font("DejaVu Sans", 11.0!)
         Me.MonthCalendarMain.Location = New System.Drawing.Point(0, 0)
         Me.MonthCalendarMain.MaxSelectionCount = 1
         Me.MonthCalendarMain.Name = "MonthCalendarMain"

@@ -68,7 +68,7 @@ Public Class FormCalendar
 
         'こちらはいままで太字にセットしたものを元に戻す必要がある。
 
-        MonthCalendarMain.AnnuallyBoldedDates = Nothing
+        MonthCalendarMain.RemoveAllAnnuallyBoldedDates()
         '表示月の最後まで
         DDate = DateSerial(Year(BaseDate), Month(BaseDate), 1)
         DCount = Month(DDate)

@@ -478,7 +478,8 @@ Public Class FormRate
             '正常終了
             mbooEvent_DataGridViewInput_CellValueChanged = False
             '日付(KEY)
-            DataGridViewInput.Rows(e.RowIndex).Cells(mC_ColumnIndex_InputDateKey).Value = typPrm.KeyDate
+            ' 保存した日付が次の変更・削除のキーになる
+            DataGridViewInput.Rows(e.RowIndex).Cells(mC_ColumnIndex_InputDateKey).Value = typPrm.InputDate
             mbooEvent_DataGridViewInput_CellValueChanged = True
 
         ElseIf typRtn.Status = EnumStatus.UPDATE_MIKAKUTEI Then
@@ -596,7 +597,8 @@ Public Class FormRate
                 Continue For
             End If
 
-            DataGridViewInput.Rows.Remove(objRow)
+            ' 行はデータテーブルから消す（Mono の Rows.Remove はバインドされた行を消さない）
+            CType(objRow.DataBoundItem, DataRowView).Delete()
 
         Next
 

@@ -99,6 +99,8 @@ Partial Class FormReport
         '
         'DateTimePickerSelectDate
         '
+        ' Mono の MonthCalendar は既定のフォントでは日付の升が文字より低く、日付が描かれないため大きめのフォントにする
+        Me.DateTimePickerSelectDate.CalendarFont = New System.Drawing.Font("DejaVu Sans", 11.0!)
         Me.DateTimePickerSelectDate.Location = New System.Drawing.Point(3, 6)
         Me.DateTimePickerSelectDate.Name = "DateTimePickerSelectDate"
         Me.DateTimePickerSelectDate.Size = New System.Drawing.Size(109, 19)

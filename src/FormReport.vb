@@ -119,6 +119,16 @@ Public Class FormReport
 
     End Sub
 
+    Private Sub LinkLabelHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinkLabelHelp.Click
+        ' オンラインヘルプへジャンプ
+        Try
+            Dim prcHelp As Process = New Process
+            prcHelp = Process.Start(gC_HelpReport)
+        Catch ExceptionErr As Exception
+
+        End Try
+    End Sub
+
     '*****************************************************************************
     '*　機能：フォーム・位置　保存
     '*　引数：フォームの名前

@@ -123,6 +123,8 @@ Partial Class FormSearch
         '
         'DateTimePickerInputTo
         '
+        ' Mono の MonthCalendar は既定のフォントでは日付の升が文字より低く、日付が描かれないため大きめのフォントにする
+        Me.DateTimePickerInputTo.CalendarFont = New System.Drawing.Font("DejaVu Sans", 11.0!)
         Me.DateTimePickerInputTo.ImeMode = System.Windows.Forms.ImeMode.Off
         Me.DateTimePickerInputTo.Location = New System.Drawing.Point(205, 46)
         Me.DateTimePickerInputTo.Name = "DateTimePickerInputTo"
@@ -140,6 +142,8 @@ Partial Class FormSearch
         '
         'DateTimePickerInputFrom
         '
+        ' Mono の MonthCalendar は既定のフォントでは日付の升が文字より低く、日付が描かれないため大きめのフォントにする
+        Me.DateTimePickerInputFrom.CalendarFont = New System.Drawing.Font("DejaVu Sans", 11.0!)
         Me.DateTimePickerInputFrom.ImeMode = System.Windows.Forms.ImeMode.Off
         Me.DateTimePickerInputFrom.Location = New System.Drawing.Point(65, 46)
         Me.DateTimePickerInputFrom.Name = "DateTimePickerInputFrom"

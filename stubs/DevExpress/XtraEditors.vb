@@ -47,6 +47,9 @@ Namespace DevExpress.XtraEditors
         ''' <summary>Puts the font and the display format on the picker once the designer is done.</summary>
         Public Overrides Sub EndInit()
             If Appearance.Options.UseFont AndAlso Appearance.Font IsNot Nothing Then mOwner.Font = Appearance.Font
+            ' Mono's MonthCalendar draws no day numbers with the default font (its day cells are lower
+            ' than a line of text), so the drop-down gets a larger one; after Font, which resets it.
+            mOwner.CalendarFont = New System.Drawing.Font("DejaVu Sans", 11.0!)
             If DisplayFormat.FormatString <> "" Then
                 mOwner.Format = DateTimePickerFormat.Custom
                 mOwner.CustomFormat = DisplayFormat.FormatString
