@@ -59,12 +59,12 @@ Public Class FormMstGoodsDetails
         ' by binding returns early. The explicit call then fills the sub-category list before
         ' Item2Id is selected in it.
         mbooComboBoxItem1_SelectedIndexChanged_Event = True
-        Me.ComboBoxItem1.SelectedValue = gtypCommonFormMstGoodsDetails.Item1Id
+        Me.ComboBoxItem1.SelectedValue = CStr(gtypCommonFormMstGoodsDetails.Item1Id)
         Call ComboBoxItem1_SelectedIndexChanged(sender, e)
 
         '' 費目２の作成
 
-        Me.ComboBoxItem2.SelectedValue = gtypCommonFormMstGoodsDetails.Item2Id
+        Me.ComboBoxItem2.SelectedValue = CStr(gtypCommonFormMstGoodsDetails.Item2Id)
 
         ' コントロールの状態を更新する処理
         If gtypCommonFormMstGoodsDetails.GoodsId = 0 Then

@@ -93,6 +93,7 @@ Partial Class FormMstItem
         Me.ButtonItem2Down.Size = New System.Drawing.Size(26, 22)
         Me.ButtonItem2Down.TabIndex = 15
         Me.ButtonItem2Down.TabStop = False
+        Me.ButtonItem2Down.Text = "↓"
         Me.ButtonItem2Down.UseVisualStyleBackColor = True
         '
         'ButtonItem2Up
@@ -103,6 +104,7 @@ Partial Class FormMstItem
         Me.ButtonItem2Up.Size = New System.Drawing.Size(26, 22)
         Me.ButtonItem2Up.TabIndex = 14
         Me.ButtonItem2Up.TabStop = False
+        Me.ButtonItem2Up.Text = "↑"
         Me.ButtonItem2Up.UseVisualStyleBackColor = True
         '
         'ButtonItem1Down
@@ -113,6 +115,7 @@ Partial Class FormMstItem
         Me.ButtonItem1Down.Size = New System.Drawing.Size(26, 22)
         Me.ButtonItem1Down.TabIndex = 13
         Me.ButtonItem1Down.TabStop = False
+        Me.ButtonItem1Down.Text = "↓"
         Me.ButtonItem1Down.UseVisualStyleBackColor = True
         '
         'ButtonItem1Up
@@ -123,6 +126,7 @@ Partial Class FormMstItem
         Me.ButtonItem1Up.Size = New System.Drawing.Size(26, 22)
         Me.ButtonItem1Up.TabIndex = 12
         Me.ButtonItem1Up.TabStop = False
+        Me.ButtonItem1Up.Text = "↑"
         Me.ButtonItem1Up.UseVisualStyleBackColor = True
         '
         'ButtonItem2Delete
