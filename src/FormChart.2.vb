@@ -96,6 +96,124 @@ Partial Public Class FormChart
 
     End Sub
     ''' <summary>
+    ''' チャート設定：項目１100%累積
+    ''' </summary>
+    Private Sub mSubChart_Item1Layered100(ByVal Account As Integer, ByVal Balance As Integer, ByVal Period As Integer)
+
+        'コントロール毎の処理
+        Dim mtypControl As New TypeC_FormChart_Item1Layered100
+        mtypControl = Control_FormChart_Item1Layered100(Account, Balance, Period)
+
+        'アラートチェック
+        With mtypControl
+            Select Case .Status
+                Case 0
+                Case Else : Exit Sub
+            End Select
+        End With
+
+        Dim mintCnt As Integer
+        For mintCnt = 0 To mtypControl.ChartDataSet.Tables.Count - 1 'シリーズアイテム繰り返し
+            Dim mSeriesPie As New Series '新規シリーズを作成
+            mSeriesPie.Name = mtypControl.ChartDataSet.Tables(mintCnt).TableName '名称指定
+            mSeriesPie.DataSource = mtypControl.ChartDataSet.Tables(mintCnt)
+
+            mSeriesPie.ArgumentScaleType = ScaleType.Qualitative '定性
+            mSeriesPie.ArgumentDataMember = "Date"
+
+            mSeriesPie.ValueScaleType = ScaleType.Numerical '数値
+            mSeriesPie.ValueDataMembers.AddRange(New String() {"Amount"})
+
+            mSeriesPie.PointOptions.PointView = PointView.SeriesNameAndValues
+            mSeriesPie.PointOptions.ValueNumericOptions.Format = mobjNumericFormat() '数値書式
+            mSeriesPie.PointOptions.ValueNumericOptions.Precision = 0 '数値小数点桁数
+
+            mSeriesPie.Label.Antialiasing = True
+
+            'チャート毎の設定はチャート毎
+            mSeriesPie.ChangeView(mobjViewType(False, False))
+
+            ChartControlMain.Series.Add(mSeriesPie) 'チャートコントロールに追加
+        Next mintCnt
+
+        ' 円グラフ（Chart2 = Pie）は XYDiagram ではないので、軸の設定は飛ばす
+        Try
+            CType(CType(ChartControlMain.Diagram, XYDiagram).AxisY.Label, AxisLabel).Antialiasing = True
+            CType(CType(ChartControlMain.Diagram, XYDiagram).AxisY, Axis).NumericOptions.Format = mobjNumericFormat() '書式（x: 通貨　C: カンマ表示）
+            CType(CType(ChartControlMain.Diagram, XYDiagram).AxisY, Axis).NumericOptions.Precision = 0 '小数点以下の表示を指定
+
+            CType(CType(ChartControlMain.Diagram, XYDiagram).AxisX.Label, AxisLabel).Antialiasing = True
+            CType(ChartControlMain.Diagram, XYDiagram).AxisX.Label.Angle = -45
+
+            CType(ChartControlMain.Diagram, XYDiagram).EnableZooming = True
+
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+    ''' <summary>
+    ''' チャート設定：項目１比較（前年比較）
+    ''' </summary>
+    Private Sub mSubChart_Compare(ByVal Account As Integer, ByVal Item1 As Integer)
+
+        'コントロール毎の処理
+        Dim mtypControl As New TypeC_FormChart_Compare
+        mtypControl = Control_FormChart_Compare(Account, Item1)
+
+        'アラートチェック
+        With mtypControl
+            Select Case .Status
+                Case 0
+                Case Else : Exit Sub
+            End Select
+        End With
+
+        Dim mintCnt As Integer
+        For mintCnt = 0 To mtypControl.ChartDataSet.Tables.Count - 1 'シリーズアイテム繰り返し（年度毎）
+            Dim mSeriesPie As New Series '新規シリーズを作成
+            mSeriesPie.Name = mtypControl.ChartDataSet.Tables(mintCnt).TableName '名称指定
+            mSeriesPie.DataSource = mtypControl.ChartDataSet.Tables(mintCnt)
+
+            mSeriesPie.ArgumentScaleType = ScaleType.Qualitative '定性
+            mSeriesPie.ArgumentDataMember = "Date"
+
+            mSeriesPie.ValueScaleType = ScaleType.Numerical '数値
+            mSeriesPie.ValueDataMembers.AddRange(New String() {"Amount"})
+
+            mSeriesPie.PointOptions.ValueNumericOptions.Format = mobjNumericFormat() '数値書式
+            mSeriesPie.PointOptions.ValueNumericOptions.Precision = 0 '数値小数点桁数
+
+            mSeriesPie.Label.Antialiasing = True
+
+            'チャート毎の設定はチャート毎
+            mSeriesPie.ChangeView(mobjViewType(False, False))
+
+            ChartControlMain.Series.Add(mSeriesPie) 'チャートコントロールに追加
+        Next mintCnt
+
+        ' レーダーチャートは RadarDiagram、スプラインは XYDiagram
+        Try
+            If gtypCommonFormChart.Chart2 = DevExpress.XtraCharts.ViewType.RadarLine Then
+                CType(ChartControlMain.Diagram, RadarDiagram).AxisY.Label.Antialiasing = True
+                CType(ChartControlMain.Diagram, RadarDiagram).AxisY.NumericOptions.Format = mobjNumericFormat()
+                CType(ChartControlMain.Diagram, RadarDiagram).AxisY.NumericOptions.Precision = 0
+                CType(ChartControlMain.Diagram, RadarDiagram).AxisX.Label.Antialiasing = True
+            Else
+                CType(ChartControlMain.Diagram, XYDiagram).AxisY.Label.Antialiasing = True
+                CType(ChartControlMain.Diagram, XYDiagram).AxisY.NumericOptions.Format = mobjNumericFormat()
+                CType(ChartControlMain.Diagram, XYDiagram).AxisY.NumericOptions.Precision = 0
+                CType(ChartControlMain.Diagram, XYDiagram).AxisX.Label.Antialiasing = True
+
+                CType(ChartControlMain.Diagram, XYDiagram).EnableZooming = True
+            End If
+
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+    ''' <summary>
     ''' チャート設定：項目１構成比
     ''' </summary>
     Private Sub mSubChart_Item1Ratio(ByVal Account As Integer, ByVal Balance As Integer, ByVal SelectMonth As Date)
@@ -326,6 +444,11 @@ Partial Public Class FormChart
             ChartControlMain.Series.Add(mSeriesPie) 'チャートコントロールに追加
         Next mintCnt
 
+        ' 円グラフは XYDiagram ではないので、軸の設定はしない
+        If mobjViewType(False) = DevExpress.XtraCharts.ViewType.Pie Then
+            Exit Sub
+        End If
+
         CType(CType(ChartControlMain.Diagram, XYDiagram).AxisY.Label, AxisLabel).Antialiasing = True
         CType(CType(ChartControlMain.Diagram, XYDiagram).AxisY, Axis).NumericOptions.Format = mobjNumericFormat() '書式（x: 通貨　C: カンマ表示）
         CType(CType(ChartControlMain.Diagram, XYDiagram).AxisY, Axis).NumericOptions.Precision = 0 '小数点以下の表示を指定
@@ -461,7 +584,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' チャート選択要求
     ''' </summary>
-    Private Sub LinkLabelChart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LinkLabelChart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabelChart.Click
         ' The menu opens at (0, Height) relative to the label, which places it just under the
         ' label's left edge.
         Call ContextMenuStripChart.Show(LinkLabelChart, 0, LinkLabelChart.Height)
@@ -469,7 +592,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 資産比較
     ''' </summary>
-    Private Sub ToolStripMenuItemAccountChangeAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemAccountChangeAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemAccountChangeAll.Click
         ' Chart codes written as literals here (1, 2, 4, 12) share one value space with the
         ' mC_Chart constants (11, 31 to 34, 41). A new code must not reuse any of them.
         gtypCommonFormChart.Chart = 1
@@ -479,7 +602,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 積み上げ
     ''' </summary>
-    Private Sub ToolStripMenuItemAccountChangeLayered_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemAccountChangeLayered_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemAccountChangeLayered.Click
         gtypCommonFormChart.Chart = 2
         Call mSubMenuListText()
         Call mSubChart_Main()
@@ -487,7 +610,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 積み上げ全て表示
     ''' </summary>
-    Private Sub ToolStripMenuItemAccountChangeLayeredAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemAccountChangeLayeredAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemAccountChangeLayeredAll.Click
         gtypCommonFormChart.Chart = 4
         Call mSubMenuListText()
         Call mSubChart_Main()
@@ -495,13 +618,13 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 期間選択要求
     ''' </summary>
-    Private Sub LinkLabelPeriod_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LinkLabelPeriod_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabelPeriod.Click
         Call ContextMenuStripPeriod.Show(LinkLabelPeriod, 0, LinkLabelPeriod.Height)
     End Sub
     ''' <summary>
     ''' 期間選択項目１ヶ月
     ''' </summary>
-    Private Sub ToolStripMenuItemPeriod1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPeriod1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPeriod1.Click
         ' The choice is stored before mSubMenuListText and mSubChart_Main run, so the label
         ' refresh and the redraw both come after the new period is set. Periods are 1, 3, 6 or 12
         ' months.
@@ -512,7 +635,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 期間選択項目３ヶ月
     ''' </summary>
-    Private Sub ToolStripMenuItemPeriod3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPeriod3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPeriod3.Click
         gtypCommonFormChart.Period = 3
         Call mSubMenuListText()
         Call mSubChart_Main()
@@ -520,7 +643,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 期間選択項目６ヶ月
     ''' </summary>
-    Private Sub ToolStripMenuItemPeriod6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPeriod6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPeriod6.Click
         gtypCommonFormChart.Period = 6
         Call mSubMenuListText()
         Call mSubChart_Main()
@@ -528,15 +651,24 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 期間選択項目１２ヶ月
     ''' </summary>
-    Private Sub ToolStripMenuItemPeriod12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPeriod12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPeriod12.Click
         gtypCommonFormChart.Period = 12
+        Call mSubMenuListText()
+        Call mSubChart_Main()
+    End Sub
+    ''' <summary>
+    ''' 期間選択項目全ての期間
+    ''' </summary>
+    Private Sub ToolStripMenuItemPeriodAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPeriodAll.Click
+        ' 60 is the longest period the item charts (mtypFncPeriod_Month) know: five years back.
+        gtypCommonFormChart.Period = 60
         Call mSubMenuListText()
         Call mSubChart_Main()
     End Sub
     ''' <summary>
     ''' 資産項目の構成比
     ''' </summary>
-    Private Sub ToolStripMenuItemAccountRatio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemAccountRatio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemAccountRatio.Click
         gtypCommonFormChart.Chart = mC_Chart_AccountRatio
         Call mSubMenuListText()
         Call mSubChart_Main()
@@ -544,7 +676,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 資産項目の増減　100%累積
     ''' </summary>
-    Private Sub ToolStripMenuItemAccountLayered100_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemAccountLayered100_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemAccountLayered100.Click
         ' 12 has no named constant; it sits next to mC_Chart_AccountRatio (11) in the asset-chart
         ' group.
         gtypCommonFormChart.Chart = 12
@@ -554,7 +686,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 項目１構成比
     ''' </summary>
-    Private Sub ToolStripMenuItemItem1Ratio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemItem1Ratio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemItem1Ratio.Click
         gtypCommonFormChart.Chart = mC_Chart_Item1Ratio
         Call mSubMenuListText()
         Call mSubChart_Main()
@@ -562,7 +694,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 項目２構成比
     ''' </summary>
-    Private Sub ToolStripMenuItemItem2Ratio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemItem2Ratio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemItem2Ratio.Click
         gtypCommonFormChart.Chart = mC_Chart_Item2Ratio
         Call mSubMenuListText()
         Call mSubChart_Main()
@@ -570,7 +702,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 項目１100%累積
     ''' </summary>
-    Private Sub ToolStripMenuItemItem1Layered100_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemItem1Layered100_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemItem1Layered100.Click
         gtypCommonFormChart.Chart = mC_Chart_Item1Layered100
         Call mSubMenuListText()
         Call mSubChart_Main()
@@ -578,7 +710,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 項目２100%累積
     ''' </summary>
-    Private Sub ToolStripMenuItemItem2Layered100_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemItem2Layered100_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemItem2Layered100.Click
         gtypCommonFormChart.Chart = mC_Chart_Item2Layered100
         Call mSubMenuListText()
         Call mSubChart_Main()
@@ -586,19 +718,19 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 再表示
     ''' </summary>
-    Private Sub LabelReflesh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LabelReflesh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelReflesh.Click
         Call mSubChart_Main()
     End Sub
     ''' <summary>
     ''' オプション選択要求（構成比用）
     ''' </summary>
-    Private Sub LinkLabelOption_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LinkLabelOption_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabelOption.Click
         Call ContextMenuStripOption.Show(LinkLabelOption, 0, LinkLabelOption.Height)
     End Sub
     ''' <summary>
     ''' 月選択要求（構成比用）
     ''' </summary>
-    Private Sub LinkLabelMonth_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LinkLabelMonth_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabelMonth.Click
         Dim mCalendar As New FormCalendar
 
         ' gtypCommonFormCalendar is shared in and out: SelectDate seeds the dialog, and after it
@@ -632,7 +764,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 構成比：全ての資産
     ''' </summary>
-    Private Sub ToolStripMenuItemOption_AccountAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemOption_AccountAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemOption_AccountAll.Click
         ' Asset sign option: 0 is all assets, 1 is plus assets, 2 is minus assets, as set by the
         ' three menu handlers.
         gtypCommonFormChart.OptionAccount = 0
@@ -642,7 +774,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 構成比：プラスの資産
     ''' </summary>
-    Private Sub ToolStripMenuItemOption_AccountPlus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemOption_AccountPlus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemOption_AccountPlus.Click
         gtypCommonFormChart.OptionAccount = 1
         Call mSubMenuListText()
         Call mSubChart_Main()
@@ -650,7 +782,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 構成比：マイナスの資産
     ''' </summary>
-    Private Sub ToolStripMenuItemOption_AccountMinus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemOption_AccountMinus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemOption_AccountMinus.Click
         gtypCommonFormChart.OptionAccount = 2
         Call mSubMenuListText()
         Call mSubChart_Main()
@@ -658,7 +790,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 残高：すべて
     ''' </summary>
-    Private Sub ToolStripMenuItemBalanceAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemBalanceAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemBalanceAll.Click
         ' Balance kind: 0 is all, 1 is income items, 2 is expense items, 3 is transfer items.
         gtypCommonFormChart.Balance = 0
         Call mSubMenuListText()
@@ -667,7 +799,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 残高：収入項目のみ
     ''' </summary>
-    Private Sub ToolStripMenuItemBalanceSyunyu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemBalanceSyunyu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemBalanceSyunyu.Click
         gtypCommonFormChart.Balance = 1
         Call mSubMenuListText()
         Call mSubChart_Main()
@@ -675,7 +807,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 残高：支出項目のみ
     ''' </summary>
-    Private Sub ToolStripMenuItemBalanceSisyutu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemBalanceSisyutu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemBalanceSisyutu.Click
         gtypCommonFormChart.Balance = 2
         Call mSubMenuListText()
         Call mSubChart_Main()
@@ -683,7 +815,7 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 残高：移動項目のみ
     ''' </summary>
-    Private Sub ToolStripMenuItemBalanceMove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemBalanceMove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemBalanceMove.Click
         gtypCommonFormChart.Balance = 3
         Call mSubMenuListText()
         Call mSubChart_Main()
@@ -691,13 +823,13 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 残高選択要求（構成比用）
     ''' </summary>
-    Private Sub LinkLabelBalance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LinkLabelBalance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabelBalance.Click
         Call ContextMenuStripBalance.Show(LinkLabelBalance, 0, LinkLabelBalance.Height)
     End Sub
     ''' <summary>
     ''' 資産選択コード
     ''' </summary>
-    Private Sub ContextMenuStripAccount_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub ContextMenuStripAccount_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStripAccount.Opening
 
         'コントロール毎の処理
         Dim mtypControl As New TypeC_FormChart_ContextMenuStripAccount_Opening
@@ -767,13 +899,13 @@ Partial Public Class FormChart
     ''' <summary>
     ''' 資産項目の選択要求
     ''' </summary>
-    Private Sub LinkLabelAccount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LinkLabelAccount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabelAccount.Click
         Call ContextMenuStripAccount.Show(LinkLabelAccount, 0, LinkLabelAccount.Height)
     End Sub
     ''' <summary>
     ''' 項目１比較
     ''' </summary>
-    Private Sub ToolStripMenuItemItem1Comparison_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemItem1Comparison_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemItem1Comparison.Click
         gtypCommonFormChart.Chart = mC_Chart_Compare
         Call mSubMenuListText()
         Call mSubChart_Main()

@@ -3,7 +3,7 @@ Imports DevExpress.XtraCharts
 Partial Public Class FormChart
     Inherits System.Windows.Forms.Form
 
-    Private Sub ContextMenuStripItem1_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub ContextMenuStripItem1_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStripItem1.Opening
         Dim wTypeC As TypeC_FormChart_ContextMenuStripItem1_Opening = Nothing
 
         ' Only Status 0 lets the rebuild go ahead. Any other value exits before Clear, so the menu
@@ -109,7 +109,7 @@ Partial Public Class FormChart
         mSubChart_Main()
     End Sub
 
-    Private Sub LinkLabelItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LinkLabelItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabelItem1.Click
         ' The menu appears at y = Height, just below the link label. Showing it raises Opening,
         ' which rebuilds the item list.
         Me.ContextMenuStripItem1.Show(LinkLabelItem1, 0, LinkLabelItem1.Height())
@@ -119,7 +119,7 @@ Partial Public Class FormChart
     ''' The Click handler only changes Checked and the stored setting. This handler is what applies
     ''' the change to the chart legend.
     ''' </summary>
-    Private Sub ToolStripMenuItemLegend_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemLegend_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemLegend.CheckedChanged
         If ToolStripMenuItemLegend.Checked = True Then
             Me.ChartControlMain.Legend.Visible = True
         Else
@@ -131,7 +131,7 @@ Partial Public Class FormChart
     ''' This handler flips Checked itself. If CheckOnClick were turned on for this item, the item's
     ''' own toggle and this one would cancel out.
     ''' </summary>
-    Private Sub ToolStripMenuItemLegend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemLegend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemLegend.Click
         If ToolStripMenuItemLegend.Checked = True Then
             ToolStripMenuItemLegend.Checked = False
             gtypCommonFormChart.Legend = False
@@ -156,7 +156,7 @@ Partial Public Class FormChart
         Next
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Apex_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Apex_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Apex.Click
         ' All palette checks are cleared first so that exactly one palette item ends up checked.
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Apex.Name
@@ -166,7 +166,7 @@ Partial Public Class FormChart
         Me.ToolStripMenuItemPalette_Apex.Checked = True
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Aspect_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Aspect_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Aspect.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Aspect.Name
         gtypCommonFormChart.Palette = Palettes.Aspect.Name
@@ -174,7 +174,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_BlackAndWhite_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_BlackAndWhite_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_BlackAndWhite.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.BlackAndWhite.Name
         gtypCommonFormChart.Palette = Palettes.BlackAndWhite.Name
@@ -182,7 +182,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Chameleon_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Chameleon_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Chameleon.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Chameleon.Name
         gtypCommonFormChart.Palette = Palettes.Chameleon.Name
@@ -190,7 +190,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Civic_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Civic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Civic.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Civic.Name
         gtypCommonFormChart.Palette = Palettes.Civic.Name
@@ -198,7 +198,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Concourse_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Concourse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Concourse.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Concourse.Name
         gtypCommonFormChart.Palette = Palettes.Concourse.Name
@@ -206,7 +206,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Equity_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Equity_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Equity.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Equity.Name
         gtypCommonFormChart.Palette = Palettes.Equity.Name
@@ -214,7 +214,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Flow_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Flow_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Flow.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Flow.Name
         gtypCommonFormChart.Palette = Palettes.Flow.Name
@@ -222,7 +222,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Foundry_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Foundry_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Foundry.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Foundry.Name
         gtypCommonFormChart.Palette = Palettes.Foundry.Name
@@ -230,7 +230,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Graycale_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Graycale_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Grayscale.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Grayscale.Name
         gtypCommonFormChart.Palette = Palettes.Grayscale.Name
@@ -238,7 +238,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_InAFog_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_InAFog_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_InAFog.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.InAFog.Name
         gtypCommonFormChart.Palette = Palettes.InAFog.Name
@@ -246,7 +246,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Median_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Median_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Median.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Median.Name
         gtypCommonFormChart.Palette = Palettes.Median.Name
@@ -254,7 +254,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Metro_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Metro_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Metro.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Metro.Name
         gtypCommonFormChart.Palette = Palettes.Metro.Name
@@ -262,7 +262,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Mixed_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Mixed_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Mixed.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Mixed.Name
         gtypCommonFormChart.Palette = Palettes.Mixed.Name
@@ -270,7 +270,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Module_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Module_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Module.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Module.Name
         gtypCommonFormChart.Palette = Palettes.Module.Name
@@ -278,7 +278,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_NatureColors_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_NatureColors_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_NatureColors.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.NatureColors.Name
         gtypCommonFormChart.Palette = Palettes.NatureColors.Name
@@ -286,7 +286,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_NorthernLights_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_NorthernLights_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_NorthernLights.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.NorthernLights.Name
         gtypCommonFormChart.Palette = Palettes.NorthernLights.Name
@@ -294,7 +294,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Office_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Office_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Office.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Office.Name
         gtypCommonFormChart.Palette = Palettes.Office.Name
@@ -302,7 +302,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Opulents_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Opulents_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Opulents.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Opulent.Name
         gtypCommonFormChart.Palette = Palettes.Opulent.Name
@@ -310,7 +310,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Origin_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Origin_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Origin.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Origin.Name
         gtypCommonFormChart.Palette = Palettes.Origin.Name
@@ -318,7 +318,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Paper_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Paper_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Paper.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Paper.Name
         gtypCommonFormChart.Palette = Palettes.Paper.Name
@@ -326,7 +326,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_PastelKit_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_PastelKit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_PastelKit.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.PastelKit.Name
         gtypCommonFormChart.Palette = Palettes.PastelKit.Name
@@ -334,7 +334,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Solstice_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Solstice_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Solstice.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Solstice.Name
         gtypCommonFormChart.Palette = Palettes.Solstice.Name
@@ -342,7 +342,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Technic_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Technic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Technic.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Technic.Name
         gtypCommonFormChart.Palette = Palettes.Technic.Name
@@ -350,7 +350,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_TerracottaPie_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_TerracottaPie_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_TerracottaPie.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.TerracottaPie.Name
         gtypCommonFormChart.Palette = Palettes.TerracottaPie.Name
@@ -358,7 +358,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_TheTrees_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_TheTrees_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_TheTrees.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.TheTrees.Name
         gtypCommonFormChart.Palette = Palettes.TheTrees.Name
@@ -366,7 +366,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Trek_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Trek_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Trek.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Trek.Name
         gtypCommonFormChart.Palette = Palettes.Trek.Name
@@ -374,7 +374,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Urban_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Urban_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Urban.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Urban.Name
         gtypCommonFormChart.Palette = Palettes.Urban.Name
@@ -382,7 +382,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemPalette_Verve_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPalette_Verve_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPalette_Verve.Click
         mSubToolStripMenuItemPaletteCheckClear()
         Me.ChartControlMain.PaletteName = Palettes.Verve.Name
         gtypCommonFormChart.Palette = Palettes.Verve.Name
@@ -393,14 +393,14 @@ Partial Public Class FormChart
     ''' <summary>
     ''' False selects the 2D view.
     ''' </summary>
-    Private Sub ToolStripMenuItem2D_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem2D_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2D.Click
         mSubViewTypeChange(False)
     End Sub
 
     ''' <summary>
     ''' True selects the 3D view.
     ''' </summary>
-    Private Sub ToolStripMenuItem3D_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem3D_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3D.Click
         mSubViewTypeChange(True)
     End Sub
 
@@ -506,7 +506,7 @@ Partial Public Class FormChart
         End Select
     End Sub
 
-    Private Sub ToolStripMenuItemChartHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemChartHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemChartHelp.Click
         ' Any exception from opening the help page is caught and ignored, so a failed launch
         ' leaves the screen as it was with no message.
         Try
@@ -522,7 +522,7 @@ Partial Public Class FormChart
         End Try
     End Sub
 
-    Private Sub LinkLabelChartFlagAccount_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabelChartFlagAccount_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelChartFlagAccount.LinkClicked
         ' ShowDialog blocks until the dialog closes. Its result is read afterwards from
         ' gtypCommonFormChartFlagAccount, not from the return value.
         Dim wFormChartFlagAccount As FormChartFlagAccount = New FormChartFlagAccount
@@ -560,7 +560,7 @@ Partial Public Class FormChart
         mSubChart_Main()
     End Sub
 
-    Private Sub LinkLabelChartFlagItem_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabelChartFlagItem_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelChartFlagItem.LinkClicked
         ' ShowDialog blocks until the dialog closes. Its result is read afterwards from
         ' gtypCommonFormChartFlagItem, not from the return value.
         Dim wFormChartFlagItem As FormChartFlagItem = New FormChartFlagItem
@@ -596,12 +596,12 @@ Partial Public Class FormChart
         mSubChart_Main()
     End Sub
 
-    Private Sub LinkLabelChart2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabelChart2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelChart2.LinkClicked
         ' The menu appears at y = Height, directly below LinkLabelChart2.
         Me.ContextMenuStripChart2.Show(Me.LinkLabelChart2, 0, Me.LinkLabelChart2.Height)
     End Sub
 
-    Private Sub ToolStripMenuItemStackedSplineArea_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripMenuItemStackedSplineArea_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItemStackedSplineArea.Click
         ' Chart2 is stored before the view change and the menu text refresh, so both run with the
         ' new chart type already in place.
         gtypCommonFormChart.Chart2 = DevExpress.XtraCharts.ViewType.StackedSplineArea
@@ -611,7 +611,7 @@ Partial Public Class FormChart
         mSubMenuListText()
     End Sub
 
-    Private Sub ToolStripMenuItemFullStackedSplineArea_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripMenuItemFullStackedSplineArea_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItemFullStackedSplineArea.Click
         gtypCommonFormChart.Chart2 = DevExpress.XtraCharts.ViewType.FullStackedSplineArea
         mSubViewTypeChange(False)
         mSubMenuListText()

@@ -460,7 +460,7 @@ Partial Public Class FormChart
 
     End Function
 
-    Private Sub ToolStripMenuItemStackedBar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemStackedBar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemStackedBar.Click
         ' Chart2 must be set before mSubViewTypeChange, because that method and the helpers it
         ' calls read it. The view is always rebuilt as 2D, whatever 3D state was shown before.
         gtypCommonFormChart.Chart2 = DevExpress.XtraCharts.ViewType.StackedBar
@@ -471,7 +471,7 @@ Partial Public Class FormChart
         mSubMenuListText()
     End Sub
 
-    Private Sub ToolStripMenuItemFullStackedBar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemFullStackedBar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemFullStackedBar.Click
         gtypCommonFormChart.Chart2 = DevExpress.XtraCharts.ViewType.FullStackedBar
 
         mSubViewTypeChange(False)
@@ -481,7 +481,7 @@ Partial Public Class FormChart
 
     End Sub
 
-    Private Sub ToolStripMenuItemSpline_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemSpline_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemSpline.Click
         ' This stores the class constant instead of a ViewType member. If the current Chart is 41,
         ' the 2D result is Spline either way, because its Case Else also returns Spline.
         gtypCommonFormChart.Chart2 = mC_Chart2_Stacked
@@ -492,7 +492,7 @@ Partial Public Class FormChart
         mSubMenuListText()
     End Sub
 
-    Private Sub ToolStripMenuItemRadarLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemRadarLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemRadarLine.Click
         ' RadarLine changes the view only when Chart is 41. For other charts it reaches their Case
         ' Else branches.
         gtypCommonFormChart.Chart2 = DevExpress.XtraCharts.ViewType.RadarLine
@@ -503,11 +503,11 @@ Partial Public Class FormChart
         mSubMenuListText()
     End Sub
 
-    Private Sub ContextMenuStripChart2_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub ContextMenuStripChart2_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStripChart2.Opening
 
     End Sub
 
-    Private Sub ToolStripMenuItemPie_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItemPie_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPie.Click
         ' Pie is kept as Pie only for charts 2 and 33. Chart 34 turns it into StackedSplineArea,
         ' but mobjNumericFormat still returns percent for it.
         gtypCommonFormChart.Chart2 = DevExpress.XtraCharts.ViewType.Pie
@@ -518,7 +518,7 @@ Partial Public Class FormChart
         mSubMenuListText()
     End Sub
 
-    Private Sub ContextMenuStripChart_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub ContextMenuStripChart_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStripChart.Opening
 
     End Sub
 

@@ -112,6 +112,7 @@ Partial Class FormChart
         Me.ToolStripMenuItemSpline = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripMenuItemSeparater3 = New System.Windows.Forms.ToolStripSeparator
         Me.ToolStripMenuItemRadarLine = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripMenuItemPie = New System.Windows.Forms.ToolStripMenuItem
         Me.ContextMenuStripChart.SuspendLayout()
         Me.FlowLayoutPanel1.SuspendLayout()
         Me.Panel1.SuspendLayout()
@@ -817,7 +818,7 @@ Partial Class FormChart
         '
         'ContextMenuStripChart2
         '
-        Me.ContextMenuStripChart2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItemStackedSplineArea, Me.ToolStripMenuItemStackedBar, Me.ToolStripMenuItemSeparater1, Me.ToolStripMenuItemFullStackedSplineArea, Me.ToolStripMenuItemFullStackedBar, Me.ToolStripMenuItemSeparater2, Me.ToolStripMenuItemSpline, Me.ToolStripMenuItemSeparater3, Me.ToolStripMenuItemRadarLine})
+        Me.ContextMenuStripChart2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItemStackedSplineArea, Me.ToolStripMenuItemStackedBar, Me.ToolStripMenuItemSeparater1, Me.ToolStripMenuItemFullStackedSplineArea, Me.ToolStripMenuItemFullStackedBar, Me.ToolStripMenuItemPie, Me.ToolStripMenuItemSeparater2, Me.ToolStripMenuItemSpline, Me.ToolStripMenuItemSeparater3, Me.ToolStripMenuItemRadarLine})
         Me.ContextMenuStripChart2.Name = "ContextMenuStripChart2"
         Me.ContextMenuStripChart2.Size = New System.Drawing.Size(148, 154)
         '
@@ -871,6 +872,12 @@ Partial Class FormChart
         Me.ToolStripMenuItemRadarLine.Name = "ToolStripMenuItemRadarLine"
         Me.ToolStripMenuItemRadarLine.Size = New System.Drawing.Size(147, 22)
         Me.ToolStripMenuItemRadarLine.Text = "レーダーチャート"
+        '
+        'ToolStripMenuItemPie
+        '
+        Me.ToolStripMenuItemPie.Name = "ToolStripMenuItemPie"
+        Me.ToolStripMenuItemPie.Size = New System.Drawing.Size(147, 22)
+        Me.ToolStripMenuItemPie.Text = "円グラフ"
         '
         'FormChart
         '

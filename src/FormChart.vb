@@ -138,6 +138,7 @@ Partial Public Class FormChart
     Friend WithEvents ToolStripMenuItemSpline As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItemSeparater3 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripMenuItemRadarLine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItemPie As System.Windows.Forms.ToolStripMenuItem
 
 #Region "定数宣言"
     '''グラフ表示状態（何をグラフに表示するか）
@@ -192,11 +193,259 @@ Partial Public Class FormChart
     ''' </summary>
     Dim mboo3D As Boolean = False
 
-    'PLACEHOLDER: being written (issue 8)
-    Private Sub mSubMenuListText()
+    ''' <summary>
+    ''' 画面ロード：選択リンク、凡例、パレット、月を gtypCommonFormChart から設定して最初のグラフを表示
+    ''' </summary>
+    Private Sub FormChart_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+
+        'コントロール毎の処理
+        Dim mtypControl As TypeC_FormChart_Load
+        mtypControl = Control_FormChart_Load(gtypCommonFormChart.Item1)
+
+        'アラートチェック
+        Select Case mtypControl.Status
+            Case 0
+            Case Else
+                Me.Close()
+                Exit Sub
+        End Select
+
+        '費目
+        LinkLabelItem1.Text = mtypControl.Item1Name
+
+        '口座（前のグラフ画面で選ばれた口座が残っていればその名称）
+        LinkLabelAccount.Text = "全ての資産"
+        If gtypCommonFormChart.Account <> 0 Then
+            Dim mtypAccount As TypeC_FormChart_ContextMenuStripAccount_Opening
+            mtypAccount = Control_FormChart_ContextMenuStripAccount_Opening()
+            If mtypAccount.Status = 0 Then
+                Dim mintCnt As Integer
+                For mintCnt = 0 To mtypAccount.AccountKeyList.Count - 1
+                    If CInt(mtypAccount.AccountKeyList(mintCnt)) = gtypCommonFormChart.Account Then
+                        LinkLabelAccount.Text = CStr(mtypAccount.AccountDataList(mintCnt))
+                    End If
+                Next mintCnt
+            End If
+        End If
+
+        '構成比の月（今日の月度）
+        mSelectMonth = Today
+        Dim mtypClosePeriod As ModuleCloseDay.Type_CommonCloseDay
+        mtypClosePeriod = gtypFncCloseDay(mSelectMonth)
+        LinkLabelMonth.Text = String.Format("{0}年{1}月", mtypClosePeriod.CloseYear, mtypClosePeriod.CloseMonth)
+
+        '表示しない口座・費目があれば太字
+        If mtypControl.AllShowAccount = False Then
+            Me.LinkLabelChartFlagAccount.Font = New Font(Me.LinkLabelChartFlagAccount.Font, FontStyle.Bold)
+        End If
+        If mtypControl.AllShowItem = False Then
+            Me.LinkLabelChartFlagItem.Font = New Font(Me.LinkLabelChartFlagItem.Font, FontStyle.Bold)
+        End If
+
+        '凡例
+        ToolStripMenuItemLegend.Checked = gtypCommonFormChart.Legend
+        Me.ChartControlMain.Legend.Visible = gtypCommonFormChart.Legend
+
+        'パレット
+        Me.ChartControlMain.PaletteName = gtypCommonFormChart.Palette
+        Call mSubPaletteCheck()
+
+        Call mSubMenuListText()
+        Call mSubChart_Main()
     End Sub
 
-    'PLACEHOLDER: being written (issue 8)
+    ''' <summary>
+    ''' 選択リンクの表示：グラフの種類が使う選択だけを見せ、その文字を gtypCommonFormChart から設定
+    ''' </summary>
+    Private Sub mSubMenuListText()
+        Dim booChart2 As Boolean = False
+        Dim booAccount As Boolean = False
+        Dim booBalance As Boolean = False
+        Dim booItem1 As Boolean = False
+        Dim booPeriod As Boolean = False
+        Dim booOption As Boolean = False
+        Dim booMonth As Boolean = False
+
+        With gtypCommonFormChart
+
+            'グラフの種類
+            Select Case .Chart
+                Case mC_Chart_AccountChangeAll
+                    LinkLabelChart.Text = ToolStripMenuItemAccountChangeAll.Text
+                    booPeriod = True
+                Case mC_Chart_AccountChangeLayered
+                    LinkLabelChart.Text = ToolStripMenuItemAccountChangeLayered.Text
+                    booChart2 = True
+                    booPeriod = True
+                Case mC_Chart_AccountChangeLayeredAll
+                    LinkLabelChart.Text = ToolStripMenuItemAccountChangeLayeredAll.Text
+                    booPeriod = True
+                Case mC_Chart_AccountLayered100
+                    LinkLabelChart.Text = ToolStripMenuItemAccountLayered100.Text
+                    booPeriod = True
+                Case mC_Chart_AccountRatio
+                    LinkLabelChart.Text = ToolStripMenuItemAccountRatio.Text
+                    booOption = True
+                Case mC_Chart_Item1Ratio
+                    LinkLabelChart.Text = ToolStripMenuItemItem1Ratio.Text
+                    booAccount = True
+                    booBalance = True
+                    booMonth = True
+                Case mC_Chart_Item2Ratio
+                    LinkLabelChart.Text = ToolStripMenuItemItem2Ratio.Text
+                    booAccount = True
+                    booItem1 = True
+                    booMonth = True
+                Case mC_Chart_Item1Layered100
+                    LinkLabelChart.Text = ToolStripMenuItemItem1Layered100.Text
+                    booChart2 = True
+                    booAccount = True
+                    booBalance = True
+                    booPeriod = True
+                Case mC_Chart_Item2Layered100
+                    LinkLabelChart.Text = ToolStripMenuItemItem2Layered100.Text
+                    booChart2 = True
+                    booAccount = True
+                    booItem1 = True
+                    booPeriod = True
+                Case mC_Chart_Compare
+                    LinkLabelChart.Text = ToolStripMenuItemItem1Comparison.Text
+                    booChart2 = True
+                    booAccount = True
+                    booItem1 = True
+            End Select
+
+            LabelSeparaterChart2.Visible = booChart2
+            LinkLabelChart2.Visible = booChart2
+            LabelSeparaterAccount.Visible = booAccount
+            LinkLabelAccount.Visible = booAccount
+            LabelSeparaterBalance.Visible = booBalance
+            LinkLabelBalance.Visible = booBalance
+            LabelSeparaterItem1.Visible = booItem1
+            LinkLabelItem1.Visible = booItem1
+            LabelSeparaterPeriod.Visible = booPeriod
+            LinkLabelPeriod.Visible = booPeriod
+            LabelSeparaterOption.Visible = booOption
+            LinkLabelOption.Visible = booOption
+            LabelSeparaterMonth.Visible = booMonth
+            LinkLabelMonth.Visible = booMonth
+
+            '表示タイプ：積層・百分率（円は口座推移と費目推移のみ）、比較はスプライン・レーダー
+            Dim booStacked As Boolean = (.Chart = mC_Chart_AccountChangeLayered Or .Chart = mC_Chart_Item1Layered100 Or .Chart = mC_Chart_Item2Layered100)
+            ToolStripMenuItemStackedSplineArea.Visible = booStacked
+            ToolStripMenuItemStackedBar.Visible = booStacked
+            ToolStripMenuItemSeparater1.Visible = booStacked
+            ToolStripMenuItemFullStackedSplineArea.Visible = booStacked
+            ToolStripMenuItemFullStackedBar.Visible = booStacked
+            ToolStripMenuItemPie.Visible = (.Chart = mC_Chart_AccountChangeLayered Or .Chart = mC_Chart_Item1Layered100)
+            ToolStripMenuItemSeparater2.Visible = False
+            ToolStripMenuItemSpline.Visible = Not booStacked
+            ToolStripMenuItemSeparater3.Visible = Not booStacked
+            ToolStripMenuItemRadarLine.Visible = Not booStacked
+
+            '表示タイプの文字は実際に描くタイプから
+            Select Case mobjViewType(False)
+                Case DevExpress.XtraCharts.ViewType.StackedBar
+                    LinkLabelChart2.Text = ToolStripMenuItemStackedBar.Text
+                Case DevExpress.XtraCharts.ViewType.FullStackedSplineArea
+                    LinkLabelChart2.Text = ToolStripMenuItemFullStackedSplineArea.Text
+                Case DevExpress.XtraCharts.ViewType.FullStackedBar
+                    LinkLabelChart2.Text = ToolStripMenuItemFullStackedBar.Text
+                Case DevExpress.XtraCharts.ViewType.Pie
+                    LinkLabelChart2.Text = ToolStripMenuItemPie.Text
+                Case DevExpress.XtraCharts.ViewType.Spline
+                    LinkLabelChart2.Text = ToolStripMenuItemSpline.Text
+                Case DevExpress.XtraCharts.ViewType.RadarLine
+                    LinkLabelChart2.Text = ToolStripMenuItemRadarLine.Text
+                Case Else
+                    LinkLabelChart2.Text = ToolStripMenuItemStackedSplineArea.Text
+            End Select
+
+            '期間：全ての期間（60ヶ月）は費目推移・内訳推移だけが扱える。口座のグラフでは過去1ヵ年に戻す
+            Dim booPeriodAll As Boolean = (.Chart = mC_Chart_Item1Layered100 Or .Chart = mC_Chart_Item2Layered100)
+            ToolStripMenuItem5.Visible = booPeriodAll
+            ToolStripMenuItemPeriodAll.Visible = booPeriodAll
+            If booPeriodAll = False And .Period = 60 Then
+                .Period = mC_Period_1Year
+            End If
+            Select Case .Period
+                Case mC_Period_1Month
+                    LinkLabelPeriod.Text = ToolStripMenuItemPeriod1.Text
+                Case mC_Period_3Month
+                    LinkLabelPeriod.Text = ToolStripMenuItemPeriod3.Text
+                Case mC_Period_6Month
+                    LinkLabelPeriod.Text = ToolStripMenuItemPeriod6.Text
+                Case mC_Period_1Year
+                    LinkLabelPeriod.Text = ToolStripMenuItemPeriod12.Text
+                Case Else
+                    LinkLabelPeriod.Text = ToolStripMenuItemPeriodAll.Text
+            End Select
+
+            '収支区分
+            Select Case .Balance
+                Case mC_Balance_Syunyu
+                    LinkLabelBalance.Text = ToolStripMenuItemBalanceSyunyu.Text
+                Case mC_Balance_Sisyutu
+                    LinkLabelBalance.Text = ToolStripMenuItemBalanceSisyutu.Text
+                Case mC_Balance_Move
+                    LinkLabelBalance.Text = ToolStripMenuItemBalanceMove.Text
+                Case Else
+                    LinkLabelBalance.Text = ToolStripMenuItemBalanceAll.Text
+            End Select
+
+            '構成比オプション
+            Select Case .OptionAccount
+                Case mC_OptionAccount_Plus
+                    LinkLabelOption.Text = ToolStripMenuItemOption_AccountPlus.Text
+                Case mC_OptionAccount_Minus
+                    LinkLabelOption.Text = ToolStripMenuItemOption_AccountMinus.Text
+                Case Else
+                    LinkLabelOption.Text = ToolStripMenuItemOption_AccountAll.Text
+            End Select
+
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' チャート表示：シリーズを消して gtypCommonFormChart.Chart のグラフを描く
+    ''' </summary>
     Private Sub mSubChart_Main()
+
+        '待機表示（描画中は表示設定のリンクの代わりに）
+        LinkLabelChartFlagAccount.Visible = False
+        LinkLabelChartFlagItem.Visible = False
+        MarqueeProgressBarControlWait.Visible = True
+
+        ChartControlMain.Series.Clear()
+
+        With gtypCommonFormChart
+            Select Case .Chart
+                Case mC_Chart_AccountChangeAll
+                    Call mSubChart_AccountChangeAll(.Period)
+                Case mC_Chart_AccountChangeLayered
+                    Call mSubChart_AccountChangeLayered(.Period)
+                Case mC_Chart_AccountChangeLayeredAll
+                    Call mSubChart_AccountChangeLayeredAll(.Period)
+                Case mC_Chart_AccountLayered100
+                    Call mSubChart_AccountLayered100(.Period)
+                Case mC_Chart_AccountRatio
+                    Call mSubChart_AccountRatio(.OptionAccount)
+                Case mC_Chart_Item1Ratio
+                    Call mSubChart_Item1Ratio(.Account, .Balance, mSelectMonth)
+                Case mC_Chart_Item2Ratio
+                    Call mSubChart_Item2Ratio(.Account, .Item1, mSelectMonth)
+                Case mC_Chart_Item1Layered100
+                    Call mSubChart_Item1Layered100(.Account, .Balance, .Period)
+                Case mC_Chart_Item2Layered100
+                    Call mSubChart_Item2Layered100(.Account, .Item1, .Period)
+                Case mC_Chart_Compare
+                    Call mSubChart_Compare(.Account, .Item1)
+            End Select
+        End With
+
+        MarqueeProgressBarControlWait.Visible = False
+        LinkLabelChartFlagAccount.Visible = True
+        LinkLabelChartFlagItem.Visible = True
+
     End Sub
 End Class

@@ -98,6 +98,8 @@ Public Class FormChartFlagItem
         Next
 
         mbooEvents_lstItem2_ItemCheck = True
+        ' 追加した行のチェックを描き直す（最後の行がチェックなしに描かれたままになるため）
+        lstItem2.Invalidate()
 
     End Sub
 

@@ -491,6 +491,8 @@ Partial Module ModuleControl
             typMItem2.AccountId = typMAccount.Id
             typMItem2.ShowOrder = typSelectMaxIdMstItem2.Showorder + 1
             typMItem2.Comment = ""
+            ' 口座の移動内訳はグラフに表示する（収入・支出とも）
+            typMItem2.ChartFlag = 1
             typMResult = Model_InsertMstItem2(typMItem2)
             If typMResult.Status = 0 Then
             Else
@@ -673,6 +675,8 @@ Partial Module ModuleControl
             typMItem2.AccountId = 0
             typMItem2.ShowOrder = 0
             typMItem2.Comment = ""
+            ' グラフ表示は費目に合わせる
+            typMItem2.ChartFlag = typMItem1.ChartFlag
             '新規項目子を作成する
             typMResult = Model_InsertMstItem2(typMItem2)
             If typMResult.Status = 0 Then

@@ -1,8 +1,9 @@
 ' Stand-in for DevExpress.XtraCharts.ChartControl (commercial, not available here): a plain Control
 ' that keeps the series it is given and paints them simply, so the computed figures can be seen.
-' Bars (stacked and full-stacked too; 3D views as flat bars), lines and filled areas for the
-' spline/area/radar views, pie slices, each point with its value, and a legend.
-' Diagram, axis, palette and label settings are kept; only the axis number format is drawn.
+' Bars (stacked and full-stacked too, negative values stacked below zero), lines and filled areas
+' for the spline/area views, a radar for RadarLine, pie slices, each point with its value, and a
+' legend. The colours follow PaletteName; 3D views get a darker depth behind each shape.
+' Diagram, axis and label settings are kept; only the axis number format is drawn.
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
 Imports System.Windows.Forms
@@ -16,15 +17,30 @@ Namespace DevExpress.XtraCharts
         Private Shared ReadOnly mColors As Color() = {Color.SteelBlue, Color.IndianRed, Color.OliveDrab, Color.Orange,
             Color.MediumPurple, Color.Teal, Color.Peru, Color.HotPink, Color.SlateGray, Color.Goldenrod}
 
+        ''' <summary>Depth of the 3D views in pixels.</summary>
+        Private Const mC_Depth As Integer = 8
+
         Private mDiagram As Diagram
 
         Public ReadOnly Property Series As SeriesCollection
         Public ReadOnly Property Legend As New Legend
-        Public Property PaletteName As String = Palettes.NatureColors.Name
+        Private mPaletteName As String = Palettes.NatureColors.Name
+
+        ''' <summary>The palette: Nature Colors is the plain set; grey palettes are greys; any other name turns the hues.</summary>
+        Public Property PaletteName As String
+            Get
+                Return mPaletteName
+            End Get
+            Set(ByVal value As String)
+                mPaletteName = value
+                Invalidate()
+            End Set
+        End Property
         Public Property CacheToMemory As Boolean
 
         Public Sub New()
             Series = New SeriesCollection(Me)
+            Legend.Owner = Me
             SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint, True)
             BackColor = Color.White
         End Sub
@@ -68,6 +84,39 @@ Namespace DevExpress.XtraCharts
         End Sub
 
 #Region "描画"
+        ''' <summary>The colour of the N-th series (or pie slice) in the current palette.</summary>
+        Private Function mColor(ByVal N As Integer) As Color
+            Dim c As Color = mColors(N Mod mColors.Length)
+            If mPaletteName = Palettes.Grayscale.Name OrElse mPaletteName = Palettes.BlackAndWhite.Name Then
+                Dim v As Integer = 40 + (N * 47) Mod 180
+                Return Color.FromArgb(v, v, v)
+            End If
+            If mPaletteName Is Nothing OrElse mPaletteName = Palettes.NatureColors.Name Then Return c
+            ' 名前から決まる角度だけ色相を回す
+            Dim turn As Integer = 0
+            For Each ch As Char In mPaletteName
+                turn = (turn * 31 + AscW(ch)) Mod 360
+            Next
+            Dim h As Double = (c.GetHue() + turn) Mod 360
+            Dim sat As Double = Math.Max(c.GetSaturation(), 0.45), lum As Double = Math.Min(Math.Max(c.GetBrightness(), 0.35), 0.6)
+            Dim q As Double = If(lum < 0.5, lum * (1 + sat), lum + sat - lum * sat), p As Double = 2 * lum - q
+            Dim rgb(2) As Integer
+            For k As Integer = 0 To 2
+                Dim t As Double = (h / 360 + (1 - k) / 3.0 + 1) Mod 1
+                Dim x As Double = If(t < 1 / 6.0, p + (q - p) * 6 * t, If(t < 0.5, q, If(t < 2 / 3.0, p + (q - p) * (2 / 3.0 - t) * 6, p)))
+                rgb(k) = CInt(Math.Round(x * 255))
+            Next
+            Return Color.FromArgb(rgb(0), rgb(1), rgb(2))
+        End Function
+
+        Private Shared Function mbooIs3D(ByVal v As ViewType) As Boolean
+            Return v.ToString().EndsWith("3D")
+        End Function
+
+        Private Shared Function mDark(ByVal c As Color) As Color
+            Return Color.FromArgb(c.A, c.R * 6 \ 10, c.G * 6 \ 10, c.B * 6 \ 10)
+        End Function
+
         Private Shared Function mbooIsPie(ByVal v As ViewType) As Boolean
             Return v = ViewType.Pie OrElse v = ViewType.Pie3D
         End Function
@@ -120,11 +169,11 @@ Namespace DevExpress.XtraCharts
             If mbooIsPie(Series(0).View) Then
                 ' 円は点ごとに色を分けるので、凡例は最初の円の引数
                 For Each p In Series(0).Points()
-                    legendItems.Add(New KeyValuePair(Of String, Color)(p.Key, mColors(legendItems.Count Mod mColors.Length)))
+                    legendItems.Add(New KeyValuePair(Of String, Color)(p.Key, mColor(legendItems.Count)))
                 Next
             Else
                 For i As Integer = 0 To Series.Count - 1
-                    If Not mbooIsPie(Series(i).View) Then legendItems.Add(New KeyValuePair(Of String, Color)(Series(i).Name, mColors(i Mod mColors.Length)))
+                    If Not mbooIsPie(Series(i).View) Then legendItems.Add(New KeyValuePair(Of String, Color)(Series(i).Name, mColor(i)))
                 Next
             End If
 
@@ -147,9 +196,60 @@ Namespace DevExpress.XtraCharts
 
             If mbooIsPie(Series(0).View) Then
                 mSubDrawPies(g, area)
+            ElseIf Series(0).View = ViewType.RadarLine Then
+                mSubDrawRadar(g, area)
             Else
                 mSubDrawXY(g, area)
             End If
+        End Sub
+
+        ''' <summary>Radar: one spoke per argument, rings for the values, each series a closed line.</summary>
+        Private Sub mSubDrawRadar(ByVal g As Graphics, ByVal area As Rectangle)
+            Dim args As New List(Of String)
+            Dim vMax As Double = 0
+            For Each s As Series In Series
+                For Each p In s.Points()
+                    If Not args.Contains(p.Key) Then args.Add(p.Key)
+                    vMax = Math.Max(vMax, p.Value)
+                Next
+            Next
+            If args.Count = 0 Then Return
+            If vMax <= 0 Then vMax = 1
+            Dim r As Single = CSng((Math.Min(area.Width, area.Height) / 2 - Font.Height) / 1.15)
+            If r < 10 Then Return
+            Dim cx As Single = area.Left + area.Width / 2.0F, cy As Single = area.Top + area.Height / 2.0F
+            Dim fp = Function(c As Integer, v As Double) As PointF
+                         Dim a As Double = -Math.PI / 2 + 2 * Math.PI * c / args.Count
+                         Return New PointF(CSng(cx + Math.Cos(a) * r * v / vMax), CSng(cy + Math.Sin(a) * r * v / vMax))
+                     End Function
+            Dim axisOpt As NumericOptions = Nothing
+            If TypeOf Diagram Is RadarDiagram Then axisOpt = CType(Diagram, RadarDiagram).AxisY.NumericOptions
+            For ring As Integer = 1 To 4
+                Dim pts As New List(Of PointF)
+                For c As Integer = 0 To args.Count - 1
+                    pts.Add(fp(c, vMax * ring / 4))
+                Next
+                g.DrawPolygon(Pens.Gainsboro, pts.ToArray())
+                Dim v As Double = vMax * ring / 4
+                g.DrawString(If(axisOpt Is Nothing, v.ToString("N0"), axisOpt.FormatValue(v, v)), Font, Brushes.Gray, cx + 2, pts(0).Y)
+            Next
+            For c As Integer = 0 To args.Count - 1
+                Dim e As PointF = fp(c, vMax)
+                g.DrawLine(Pens.Gainsboro, cx, cy, e.X, e.Y)
+                Dim o As PointF = fp(c, vMax * 1.12)
+                Dim sz As SizeF = g.MeasureString(args(c), Font)
+                g.DrawString(args(c), Font, Brushes.Black, o.X - sz.Width / 2, o.Y - sz.Height / 2)
+            Next
+            For i As Integer = 0 To Series.Count - 1
+                Dim pts As New List(Of PointF)
+                For Each p In Series(i).Points()
+                    pts.Add(fp(args.IndexOf(p.Key), p.Value))
+                Next
+                If pts.Count = 0 Then Continue For
+                Using pen As New Pen(mColor(i), 2)
+                    If pts.Count > 1 Then g.DrawPolygon(pen, pts.ToArray()) Else g.DrawEllipse(pen, pts(0).X - 3, pts(0).Y - 3, 6, 6)
+                End Using
+            Next
         End Sub
 
         ''' <summary>One pie per series side by side, slices coloured by point.</summary>
@@ -166,10 +266,25 @@ Namespace DevExpress.XtraCharts
                 Dim total As Double = pts.Where(Function(p) p.Value > 0).Sum(Function(p) p.Value)
                 If total <= 0 Then Continue For
                 Dim angle As Single = -90
+                If mbooIs3D(s.View) Then
+                    ' 3D：少しつぶして、下に厚みを描く
+                    rc = New Rectangle(rc.Left, rc.Top, rc.Width, rc.Height * 3 \ 4)
+                    For i As Integer = 0 To pts.Count - 1
+                        If pts(i).Value <= 0 Then Continue For
+                        Dim sw As Single = CSng(pts(i).Value / total * 360)
+                        Using b As New SolidBrush(mDark(mColor(i)))
+                            For d As Integer = mC_Depth To 1 Step -1
+                                g.FillPie(b, New Rectangle(rc.Left, rc.Top + d, rc.Width, rc.Height), angle, sw)
+                            Next
+                        End Using
+                        angle += sw
+                    Next
+                    angle = -90
+                End If
                 For i As Integer = 0 To pts.Count - 1
                     If pts(i).Value <= 0 Then Continue For
                     Dim sweep As Single = CSng(pts(i).Value / total * 360)
-                    Using b As New SolidBrush(mColors(i Mod mColors.Length))
+                    Using b As New SolidBrush(mColor(i))
                         g.FillPie(b, rc, angle, sweep)
                     End Using
                     g.DrawPie(Pens.White, rc, angle, sweep)
@@ -177,7 +292,7 @@ Namespace DevExpress.XtraCharts
                     Dim txt As String = mstrPointText(s, pts(i).Key, pts(i).Value, pts(i).Value / total)
                     Dim sz As SizeF = g.MeasureString(txt, Font)
                     Dim cx As Single = CSng(rc.Left + size / 2 + Math.Cos(mid) * size * 0.33) - sz.Width / 2
-                    Dim cy As Single = CSng(rc.Top + size / 2 + Math.Sin(mid) * size * 0.33) - sz.Height / 2
+                    Dim cy As Single = CSng(rc.Top + rc.Height / 2 + Math.Sin(mid) * rc.Height * 0.33) - sz.Height / 2
                     g.DrawString(txt, Font, Brushes.Black, cx, cy)
                     angle += sweep
                 Next
@@ -198,7 +313,7 @@ Namespace DevExpress.XtraCharts
             Next
             If args.Count = 0 Then Return
 
-            ' 各点の下端と上端（積み上げは前のシリーズの上、100%積み上げは割合）
+            ' 各点の下端と上端（積み上げは前のシリーズの上、負の値は 0 から下へ、100%積み上げは割合）
             Dim n As Integer = Series.Count
             Dim lo(n - 1, args.Count - 1), hi(n - 1, args.Count - 1), share(n - 1, args.Count - 1) As Double
             Dim barSlots As New List(Of String)
@@ -209,7 +324,7 @@ Namespace DevExpress.XtraCharts
                     Dim k As String = mstrStack(Series(i).View)
                     Dim v As Double = 0
                     vals(i).TryGetValue(args(c), v)
-                    If k <> "" Then sums(k) = If(sums.ContainsKey(k), sums(k), 0) + v
+                    If k <> "" Then sums(k) = If(sums.ContainsKey(k), sums(k), 0) + Math.Abs(v)
                 Next
                 For i As Integer = 0 To n - 1
                     Dim k As String = mstrStack(Series(i).View)
@@ -221,8 +336,9 @@ Namespace DevExpress.XtraCharts
                         v = share(i, c)
                     End If
                     If k <> "" Then
-                        lo(i, c) = If(tops.ContainsKey(k), tops(k), 0)
-                        tops(k) = lo(i, c) + v
+                        Dim side As String = k & If(v < 0, "-", "+")
+                        lo(i, c) = If(tops.ContainsKey(side), tops(side), 0)
+                        tops(side) = lo(i, c) + v
                     End If
                     hi(i, c) = lo(i, c) + v
                 Next
@@ -287,7 +403,8 @@ Namespace DevExpress.XtraCharts
                     If mbooIsPie(s.View) OrElse vals(i).Count = 0 Then Continue For
                     Dim kind As Integer = If(mbooIsBar(s.View), 0, If(mbooIsArea(s.View), 1, 2))
                     If kind <> pass Then Continue For
-                    Dim col As Color = mColors(i Mod mColors.Length)
+                    Dim col As Color = mColor(i)
+                    Dim depth As Integer = If(mbooIs3D(s.View), mC_Depth, 0)
                     Dim stacked As Boolean = mstrStack(s.View) <> ""
                     Dim cats As New List(Of Integer), top As New List(Of PointF), bottom As New List(Of PointF)
                     For c As Integer = 0 To args.Count - 1
@@ -303,12 +420,28 @@ Namespace DevExpress.XtraCharts
                             Dim x As Single = plot.Left + catW * cats(k) + catW * 0.1F + slotW * slot
                             Dim yb As Single = fy(lo(i, cats(k)))
                             Dim y1 As Single = Math.Min(top(k).Y, yb), y2 As Single = Math.Max(top(k).Y, yb)
+                            If depth > 0 Then
+                                Using b As New SolidBrush(mDark(col))
+                                    g.FillPolygon(b, {New PointF(x, y1), New PointF(x + depth, y1 - depth), New PointF(x + slotW + depth, y1 - depth),
+                                                      New PointF(x + slotW + depth, y2 - depth), New PointF(x + slotW, y2), New PointF(x + slotW, y1)})
+                                End Using
+                            End If
                             Using b As New SolidBrush(col)
                                 g.FillRectangle(b, x, y1, slotW, Math.Max(y2 - y1, 1))
                             End Using
                             top(k) = New PointF(x + slotW / 2, If(stacked, (y1 + y2) / 2, top(k).Y))
                         Next
                     Else
+                        If depth > 0 AndAlso top.Count > 1 Then
+                            ' 3D：上端の後ろに奥行きの帯
+                            Dim band As New List(Of PointF)(top)
+                            For k As Integer = top.Count - 1 To 0 Step -1
+                                band.Add(New PointF(top(k).X + depth, top(k).Y - depth))
+                            Next
+                            Using b As New SolidBrush(mDark(col))
+                                g.FillPolygon(b, band.ToArray())
+                            End Using
+                        End If
                         If kind = 1 Then
                             Dim poly As New List(Of PointF)(top)
                             poly.AddRange(bottom)
@@ -323,6 +456,8 @@ Namespace DevExpress.XtraCharts
                     For k As Integer = 0 To cats.Count - 1
                         Dim v As Double = 0
                         If Not vals(i).TryGetValue(args(cats(k)), v) Then Continue For
+                        ' 値は軸の目盛りと同じ間引きで、積み上げの 0 は書かない
+                        If cats(k) Mod every <> 0 OrElse (stacked AndAlso v = 0) Then Continue For
                         Dim txt As String = mstrPointText(s, args(cats(k)), v, share(i, cats(k)))
                         Dim sz As SizeF = g.MeasureString(txt, Font)
                         Dim y As Single = top(k).Y - sz.Height

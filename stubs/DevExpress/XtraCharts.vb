@@ -83,7 +83,19 @@ Namespace DevExpress.XtraCharts
     End Class
 
     Public Class Legend
-        Public Property Visible As Boolean = True
+        Friend Owner As System.Windows.Forms.Control
+        Private mVisible As Boolean = True
+
+        ''' <summary>Showing or hiding the legend repaints the chart.</summary>
+        Public Property Visible As Boolean
+            Get
+                Return mVisible
+            End Get
+            Set(ByVal value As Boolean)
+                mVisible = value
+                If Owner IsNot Nothing Then Owner.Invalidate()
+            End Set
+        End Property
     End Class
 #End Region
 
