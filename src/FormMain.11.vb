@@ -56,4 +56,41 @@ Partial Public Class FormMain
 
     Private Sub LinkLabelPreviousDate1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelPreviousDate1.LinkClicked
     End Sub
+
+    ''' <summary>
+    ''' 値（ValueMember）と表示（DisplayMember）をデータソースの表から引き当てるコンボボックスセル。
+    ''' Mono の DataGridViewComboBoxCell は表示時にも確定時にもこの引き当てをしないため、ID の列に使う。
+    ''' </summary>
+    Private Class DataGridViewValueComboBoxCell
+        Inherits DataGridViewComboBoxCell
+
+        Protected Overrides Function GetFormattedValue(ByVal value As Object, ByVal rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle, ByVal valueTypeConverter As System.ComponentModel.TypeConverter, ByVal formattedValueTypeConverter As System.ComponentModel.TypeConverter, ByVal context As DataGridViewDataErrorContexts) As Object
+            Dim objRow As DataRow = mobjFncFindRow(ValueMember, value)
+            If objRow Is Nothing Then
+                Return MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
+            End If
+            Return objRow(DisplayMember)
+        End Function
+
+        Public Overrides Function ParseFormattedValue(ByVal formattedValue As Object, ByVal cellStyle As DataGridViewCellStyle, ByVal formattedValueTypeConverter As System.ComponentModel.TypeConverter, ByVal valueTypeConverter As System.ComponentModel.TypeConverter) As Object
+            Dim objRow As DataRow = mobjFncFindRow(DisplayMember, formattedValue)
+            If objRow Is Nothing Then
+                Return MyBase.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, valueTypeConverter)
+            End If
+            Return objRow(ValueMember)
+        End Function
+
+        Private Function mobjFncFindRow(ByVal Member As String, ByVal Value As Object) As DataRow
+            Dim objTable As DataTable = TryCast(DataSource, DataTable)
+            If objTable Is Nothing OrElse Member = "" OrElse Value Is Nothing OrElse IsDBNull(Value) Then
+                Return Nothing
+            End If
+            For Each objRow As DataRow In objTable.Rows
+                If CStr(objRow(Member)) = CStr(Value) Then
+                    Return objRow
+                End If
+            Next
+            Return Nothing
+        End Function
+    End Class
 End Class

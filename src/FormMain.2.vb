@@ -298,6 +298,8 @@ Partial Public Class FormMain
             Call mSubInputTableColoring()
 
             If MoveOnly = True Then
+                ' 移動の一覧を読み直したので、入力用の既定行を加え直す
+                mSubDefaultInsert_InputMove()
                 Me.Cursor = Cursors.Default
                 Exit Sub
             End If

@@ -179,6 +179,7 @@ Partial Public Class FormMain
 
         '<<費目>>
         colInputItem1.Name = "費目"
+        colInputItem1.CellTemplate = New DataGridViewValueComboBoxCell
         colInputItem1.DataPropertyName = "InputItem1"
         colInputItem1.ValueMember = "Id"
         colInputItem1.DisplayMember = "Name"
@@ -190,6 +191,7 @@ Partial Public Class FormMain
 
         '<<内訳>>
         colInputItem2.Name = "内訳"
+        colInputItem2.CellTemplate = New DataGridViewValueComboBoxCell
         colInputItem2.DataPropertyName = "InputItem2"
         colInputItem2.ValueMember = "Id"
         colInputItem2.DisplayMember = "Name"
@@ -238,6 +240,7 @@ Partial Public Class FormMain
 
         '<<口座区分>>
         colInputAccount.Name = "口座"
+        colInputAccount.CellTemplate = New DataGridViewValueComboBoxCell
         colInputAccount.DataPropertyName = "InputAccount"
         colInputAccount.ValueMember = "Id"
         colInputAccount.DisplayMember = "Name"
@@ -315,6 +318,7 @@ Partial Public Class FormMain
 
         '<<元口座>>
         colMoveAccountFrom.Name = "元口座"
+        colMoveAccountFrom.CellTemplate = New DataGridViewValueComboBoxCell
         colMoveAccountFrom.DataPropertyName = "MoveAccountFrom"
         colMoveAccountFrom.ValueMember = "Id"
         colMoveAccountFrom.DisplayMember = "Name"
@@ -326,6 +330,7 @@ Partial Public Class FormMain
 
         '<<先口座>>
         colMoveAccountTo.Name = "先口座"
+        colMoveAccountTo.CellTemplate = New DataGridViewValueComboBoxCell
         colMoveAccountTo.DataPropertyName = "MoveAccountTo"
         colMoveAccountTo.ValueMember = "Id"
         colMoveAccountTo.DisplayMember = "Name"
@@ -583,14 +588,49 @@ Partial Public Class FormMain
             Else
                 DataGridViewInputMove.Rows(e.RowIndex).Cells(4).Style.BackColor = Color.Gray
                 If e.ColumnIndex = 4 Then
-                    'E110:元先の通貨が異なっている為、入力はできません。
-                    gobjFncMessage("I110", "", "", "")
+                    ' 元金額・先金額は外貨の入力画面で入力する（自動入力行は上で取消済み）
+                    If e.Cancel = False Then
+                        Me.BeginInvoke(New Action(Of Integer)(AddressOf mSubForeingCurrency), e.RowIndex)
+                    End If
 
                     'キャンセル
                     e.Cancel = True
                 End If
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' 通貨の異なる口座間移動の元金額・先金額を FormForeingCurrency で入力し、行に書き戻して保存する
+    ''' </summary>
+    ''' <param name="RowIndex">行インデックス</param>
+    Private Sub mSubForeingCurrency(ByVal RowIndex As Integer)
+        Dim objForm As New FormForeingCurrency
+        Dim rctCell As Rectangle = DataGridViewInputMove.GetCellDisplayRectangle(3, RowIndex, False)
+        Dim pntCell As Point = DataGridViewInputMove.PointToScreen(New Point(rctCell.Left, rctCell.Bottom))
+
+        With DataGridViewInputMove.Rows(RowIndex)
+            gtypCommonFormForeingCurrency.AccountFrom = CInt(.Cells(1).Value)
+            gtypCommonFormForeingCurrency.AccountTo = CInt(.Cells(2).Value)
+            gtypCommonFormForeingCurrency.AmountFrom = gdecFncSpaceCDec(.Cells(3).Value.ToString)
+            gtypCommonFormForeingCurrency.AmountTo = gdecFncSpaceCDec(.Cells(4).Value.ToString)
+            gtypCommonFormForeingCurrency.Top = pntCell.Y
+            gtypCommonFormForeingCurrency.Left = pntCell.X
+            gtypCommonFormForeingCurrency.FocusAmountTo = True
+
+            objForm.ShowDialog()
+            objForm.Dispose()
+            If gtypCommonFormForeingCurrency.Status <> 0 Then
+                Exit Sub
+            End If
+
+            ' 両方の金額を書いてから一度だけ保存する
+            mbooDataGridViewInputMove_CellValueChanged_Event = False
+            .Cells(3).Value = CStr(gtypCommonFormForeingCurrency.AmountFrom)
+            .Cells(4).Value = CStr(gtypCommonFormForeingCurrency.AmountTo)
+            mbooDataGridViewInputMove_CellValueChanged_Event = True
+        End With
+        DataGridViewInputMove_CellValueChanged(DataGridViewInputMove, New DataGridViewCellEventArgs(4, RowIndex))
     End Sub
 
     Private Sub DataGridViewInputMove_CellEnter(ByVal sender As Object, _

@@ -427,6 +427,12 @@ Partial Public Class FormMain
         ' A click on the column header row has row index -1, and there is no data row for it.
         If e.RowIndex = -1 Then Exit Sub
 
+        ' Mono は選択を更新する前に CellClick を起こすため、下の SelectedCells が読むクリックしたセルをここで選択する
+        If e.ColumnIndex >= 0 Then
+            DataGridViewTable.ClearSelection()
+            DataGridViewTable(e.ColumnIndex, e.RowIndex).Selected = True
+        End If
+
         ' The defaults are reset on every click and then replaced by the clicked row's item ids,
         ' unless the row is one of the kinds listed below.
         mintDefaultItem1 = gtypCommonSetting.DefaultItem1

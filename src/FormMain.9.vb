@@ -179,7 +179,8 @@ Partial Public Class FormMain
             ' Skip the new-entry row, which can be part of the selection.
             If oRow.Index = DataGridViewInput.Rows.Count - 1 Then
             Else
-                DataGridViewInput.Rows.Remove(oRow)
+                ' 行はデータソースの表から消す（Mono は連結した DataGridView の Rows.Remove で表の行を消さない）
+                CType(oRow.DataBoundItem, DataRowView).Row.Delete()
             End If
 
         Next
@@ -256,7 +257,8 @@ Partial Public Class FormMain
 
             If oRow.Index = DataGridViewInputMove.Rows.Count - 1 Then
             Else
-                DataGridViewInputMove.Rows.Remove(oRow)
+                ' 行はデータソースの表から消す（Mono は連結した DataGridView の Rows.Remove で表の行を消さない）
+                CType(oRow.DataBoundItem, DataRowView).Row.Delete()
             End If
 
         Next

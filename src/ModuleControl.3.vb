@@ -503,9 +503,9 @@ Control_FormInputAuto_ListViewMainRefresh_Err:
         typC_Common.Status = 9
 
         Try
-            ' The False argument overwrites any existing file. The file is written in the system's
-            ' default ANSI code page, not UTF-8.
-            outFile = New IO.StreamWriter(FileName, False, System.Text.Encoding.Default)
+            ' The False argument overwrites any existing file. The file is written in Shift_JIS
+            ' (code page 932, the ANSI code page of Japanese Windows), not UTF-8.
+            outFile = New IO.StreamWriter(FileName, False, System.Text.Encoding.GetEncoding(932))
 
             ' The header uses columns 1 to 9 and leaves out column 0, which holds the row id and
             ' is only used to skip new rows.
@@ -618,7 +618,7 @@ Control_FormInputAuto_ListViewMainRefresh_Err:
         typC_Common.Status = 9
 
         Try
-            outFile = New IO.StreamWriter(FileName, False, System.Text.Encoding.Default)
+            outFile = New IO.StreamWriter(FileName, False, System.Text.Encoding.GetEncoding(932))
 
             ' 見出し
             strLine = ""
