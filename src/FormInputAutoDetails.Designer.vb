@@ -115,6 +115,8 @@ Partial Class FormInputAutoDetails
         '
         'DateTimePickerNextDate
         '
+        ' Mono の MonthCalendar は既定のフォントでは日付の升が文字より低く、日付が描かれないため大きめのフォントにする
+        Me.DateTimePickerNextDate.CalendarFont = New System.Drawing.Font("DejaVu Sans", 11.0!)
         Me.DateTimePickerNextDate.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DateTimePickerNextDate.Location = New System.Drawing.Point(90, 18)
         Me.DateTimePickerNextDate.Name = "DateTimePickerNextDate"
