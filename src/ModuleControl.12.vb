@@ -643,49 +643,37 @@ Partial Module ModuleControl
     ''' 集計表の費目１行の展開状態（0:閉じる 1:展開する）を記録する。
     ''' </summary>
     Public Function Control_FormMain_TableExpand_Save(ByVal Item1Id As Integer, ByVal Expand As Integer) As TypeC_Common
-        Dim TYPC_Common As New TypeC_Common
-
-        TYPC_Common.Status = 9
-
         gadoTransaction = gadoConnection.BeginTransaction
-        If Model_UpdateMstItem1_Expand(Item1Id, Expand).Status = 0 Then
-        Else
-            gadoTransaction.Rollback()
-            gadoTransaction.Dispose()
-            Return TYPC_Common
-        End If
-        gadoTransaction.Commit()
-        gadoTransaction.Dispose()
-
-        TYPC_Common.Status = 0
-        Return TYPC_Common
-
+        Return mtypFncTransactionEnd(Model_UpdateMstItem1_Expand(Item1Id, Expand))
     End Function
 
     ''' <summary>
     ''' 集計表の全ての費目１行の展開状態（0:全て閉じる 1:全て展開する）を記録する。
     ''' </summary>
     Public Function Control_FormMain_TableExpand_SaveAll(ByVal Expand As Integer) As TypeC_Common
-        Dim TYPC_Common As New TypeC_Common
-
-        TYPC_Common.Status = 9
-
         gadoTransaction = gadoConnection.BeginTransaction
-        If Model_UpdateMstItem1_ExpandAll(Expand).Status = 0 Then
-        Else
-            gadoTransaction.Rollback()
-            gadoTransaction.Dispose()
-            Return TYPC_Common
-        End If
-        gadoTransaction.Commit()
-        gadoTransaction.Dispose()
-
-        TYPC_Common.Status = 0
-        Return TYPC_Common
-
+        Return mtypFncTransactionEnd(Model_UpdateMstItem1_ExpandAll(Expand))
     End Function
 
 #End Region
+
+    ''' <summary>
+    ''' 開始したトランザクションを、モデル処理が正常（Status 0）ならコミットし、それ以外はロールバックする。
+    ''' </summary>
+    Private Function mtypFncTransactionEnd(ByVal typModel As TypeM_Common) As TypeC_Common
+        Dim TYPC_Common As New TypeC_Common
+
+        If typModel.Status = 0 Then
+            gadoTransaction.Commit()
+            TYPC_Common.Status = 0
+        Else
+            gadoTransaction.Rollback()
+            TYPC_Common.Status = 9
+        End If
+        gadoTransaction.Dispose()
+
+        Return TYPC_Common
+    End Function
 
 #Region "Control_FormMain_ToolBar"
 
@@ -693,28 +681,14 @@ Partial Module ModuleControl
     ''' ツールバーの表示（汎用マスタ TOOLBAR/0 の DATAN1 1:表示 0:非表示）を記録する。
     ''' </summary>
     Public Function Control_FormMain_ToolBar(ByVal ShowFlag As Boolean) As TypeC_Common
-        Dim TYPC_Common As New TypeC_Common
         Dim typUpdateMstGeneral_N1 As New TypeM_UpdateMstGeneral_N1
-
-        TYPC_Common.Status = 9
 
         typUpdateMstGeneral_N1.GeneralCode = "TOOLBAR"
         typUpdateMstGeneral_N1.Id = 0
         typUpdateMstGeneral_N1.Number1 = IIf(ShowFlag, 1, 0)
 
         gadoTransaction = gadoConnection.BeginTransaction
-        If Model_UpdateMstGeneral_N1(typUpdateMstGeneral_N1).Status = 0 Then
-        Else
-            gadoTransaction.Rollback()
-            gadoTransaction.Dispose()
-            Return TYPC_Common
-        End If
-        gadoTransaction.Commit()
-        gadoTransaction.Dispose()
-
-        TYPC_Common.Status = 0
-        Return TYPC_Common
-
+        Return mtypFncTransactionEnd(Model_UpdateMstGeneral_N1(typUpdateMstGeneral_N1))
     End Function
 
 #End Region
