@@ -436,7 +436,8 @@ Partial Public Class FormChart
                     Case DevExpress.XtraCharts.ViewType.FullStackedBar
                         Return DevExpress.XtraCharts.NumericFormat.Percent
                     Case DevExpress.XtraCharts.ViewType.Pie
-                        Return DevExpress.XtraCharts.NumericFormat.Percent
+                        ' mobjViewType draws a Pie choice here as StackedSplineArea, so amounts.
+                        Return DevExpress.XtraCharts.NumericFormat.Currency
                     Case Else
                         Return DevExpress.XtraCharts.NumericFormat.General
                 End Select

@@ -161,7 +161,7 @@ Module ModuleModelSelectChart
                 typPeriodDate.PeriodFrom.Add(typCloseDay.MonthFirstDate)
                 typPeriodDate.PeriodTo.Add(typCloseDay.MonthFirstDate)
                 Dim CloseDateTmp As Date = typPeriodDate.PeriodFrom.Item(0)
-                Do While CloseDateTmp <= Today
+                Do While CloseDateTmp < Today
                     CloseDateTmp = DateAdd(DateInterval.Day, 1, CloseDateTmp)
                     typPeriodDate.PeriodFrom.Add(CloseDateTmp)
                     typPeriodDate.PeriodTo.Add(CloseDateTmp)

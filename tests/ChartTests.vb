@@ -71,11 +71,11 @@ Public Class ChartTests
     ''' <summary>
     ''' FormMain_Load のグラフ初期設定に Chart を重ねて画面を開き、描かれたシリーズを返す（画面は閉じる）。
     ''' </summary>
-    Private Shared Function Draw(ByVal Chart As Integer, Optional ByVal Item1 As Integer = Salary, Optional ByVal Chart2 As ViewType = ViewType.Area) As List(Of Series)
+    Private Shared Function Draw(ByVal Chart As Integer, Optional ByVal Item1 As Integer = Salary, Optional ByVal Chart2 As ViewType = ViewType.Area, Optional ByVal Period As Integer = 3, Optional ByVal AxisFormat As List(Of NumericFormat) = Nothing) As List(Of Series)
         gtypCommonFormChart = New Type_CommonFormChart
         gtypCommonFormChart.Chart = Chart
         gtypCommonFormChart.Chart2 = Chart2
-        gtypCommonFormChart.Period = 3
+        gtypCommonFormChart.Period = Period
         gtypCommonFormChart.Item1 = Item1
         gtypCommonFormChart.Palette = Palettes.NatureColors.Name
         gtypCommonFormChart.Legend = True
@@ -87,6 +87,7 @@ Public Class ChartTests
             Using frm As New FormChart
                 frm.Show()
                 Dim lst As New List(Of Series)(frm.ChartControlMain.Series)
+                If AxisFormat IsNot Nothing Then AxisFormat.Add(CType(frm.ChartControlMain.Diagram, XYDiagram).AxisY.NumericOptions.Format)
                 frm.Close()
                 Assert.Empty(errors)
                 Return lst
@@ -205,6 +206,29 @@ Public Class ChartTests
         Dim lst = Draw(34, Food)
         Assert.Equal({0R, 0R, 30000R, 25000R}, Values(Named(lst, "食料品")))
         Assert.Equal({0R, 0R, 10000R, 0R}, Values(Named(lst, "外食")))
+    End Sub
+
+    ''' <summary>
+    ''' 費目推移で円グラフを選んでから内訳推移に切り替えると、積層面で描かれ、値の軸も金額のまま。
+    ''' </summary>
+    <Fact>
+    Public Sub SubItemTrendAfterAPieShowsAmountsOnTheAxis()
+        OpenBookWithEntries()
+        Dim formats As New List(Of NumericFormat)
+        Dim lst = Draw(34, Food, ViewType.Pie, 3, formats)
+        Assert.Equal(ViewType.StackedSplineArea, Named(lst, "食料品").View)
+        Assert.Equal(NumericFormat.Currency, formats.Single())
+    End Sub
+
+    ''' <summary>
+    ''' 今月の内訳推移（費目推移も同じ期間）は月度の初日から今日までの日ごとで、明日の点はない。
+    ''' </summary>
+    <Fact>
+    Public Sub ThisMonthTrendEndsToday()
+        OpenBookWithEntries()
+        Dim s As Series = Named(Draw(34, Food, ViewType.Area, 1), "食料品")
+        Assert.Equal(Today.Day, s.Points().Count)
+        Assert.Equal(25000, Values(s).First())
     End Sub
 
     <Fact>
