@@ -59,10 +59,20 @@ Partial Public Class FormMain
 
     ''' <summary>
     ''' 値（ValueMember）と表示（DisplayMember）をデータソースの表から引き当てるコンボボックスセル。
-    ''' Mono の DataGridViewComboBoxCell は表示時にも確定時にもこの引き当てをしないため、ID の列に使う。
+    ''' Mono の DataGridViewComboBoxCell は表示時にも確定時にもこの引き当てをせず、編集を始めるときも
+    ''' 編集用のコンボボックスでセルの値を選ばないため、ID の列に使う。
     ''' </summary>
     Private Class DataGridViewValueComboBoxCell
         Inherits DataGridViewComboBoxCell
+
+        Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
+            MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+            ' 選ばないままだと先頭（または前に選んだ）項目が確定時に書き戻されるため、セルの値の行を選ぶ
+            Dim objRow As DataRow = mobjFncFindRow(ValueMember, GetValue(rowIndex))
+            If objRow IsNot Nothing Then
+                CType(DataGridView.EditingControl, ComboBox).SelectedValue = objRow(ValueMember)
+            End If
+        End Sub
 
         Protected Overrides Function GetFormattedValue(ByVal value As Object, ByVal rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle, ByVal valueTypeConverter As System.ComponentModel.TypeConverter, ByVal formattedValueTypeConverter As System.ComponentModel.TypeConverter, ByVal context As DataGridViewDataErrorContexts) As Object
             Dim objRow As DataRow = mobjFncFindRow(ValueMember, value)

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' 家計簿の画面（FormMain）の仕事：週・月の集計表、収入・支出の記入と変更・削除、口座間移動、
-''' 通貨の異なる口座間移動、集計表の展開状態、集計表の CSV、バックアップと復元。
-''' 画面が呼ぶ controllers（Control_FormMain*）を、テンプレートから作った帳簿で通す。
+''' 通貨の異なる口座間移動、集計表の展開状態、集計表の CSV、バックアップと復元、記入の表の費目の選択。
+''' 画面が呼ぶ controllers（Control_FormMain*）を、テンプレートから作った帳簿で通す（費目の選択は FormMain の表で）。
 ''' </summary>
 Public Class MainTests
 
@@ -176,6 +176,37 @@ Public Class MainTests
         Assert.Equal(0, Control_FormMainInputList(0, #4/12/2010#, False).InputID.Count)
         Dim typWeek As TypeC_FormMainTableWeekList = Control_FormMainTableWeekList(0, #4/12/2010#)
         Assert.Equal(0D, CDec(typWeek.TableWeekAmount(WeekRow(typWeek, BalanceKbnExpense, Food()))))
+    End Sub
+
+    <Fact>
+    Public Sub ItemEditorOpensOnTheRowsOwnItemAndSavesOnlyAChoice()
+        Book.OpenBook()
+        Dim intId As Integer = Entry(0, Today, 3200D, AccountCash).ToId
+        Dim typBefore As TypeC_FormMainInputList = Control_FormMainInputList(0, Today, False)
+        Using frm As New FormMain
+            frm.Show()
+            Dim grid As DataGridView = frm.DataGridViewInput
+            Dim intRow As Integer = -1
+            For i As Integer = 0 To grid.RowCount - 1
+                If CStr(grid(0, i).Value) = CStr(intId) Then intRow = i
+            Next
+            ' 費目のセルを編集する：コンボボックスは行の費目（食費）で開く
+            grid.CurrentCell = grid(2, intRow)
+            Assert.True(grid.BeginEdit(True))
+            Assert.Equal(CStr(Food()), CStr(CType(grid.EditingControl, ComboBox).SelectedValue))
+            ' 何も選ばずに編集を終えても、帳簿は変わらない
+            Assert.True(grid.EndEdit())
+            Dim typList As TypeC_FormMainInputList = Control_FormMainInputList(0, Today, False)
+            Assert.Equal(typBefore.InputItem1(0), typList.InputItem1(0))
+            Assert.Equal(typBefore.InputItem2(0), typList.InputItem2(0))
+
+            ' 別の費目（支出の 2 番目）を選ぶと、その費目が保存される
+            Dim intOther As Integer = CInt(Model_SelectMstitem1List(BalanceKbnExpense).Id(1))
+            Assert.True(grid.BeginEdit(True))
+            CType(grid.EditingControl, ComboBox).SelectedValue = CStr(intOther)
+            Assert.True(grid.EndEdit())
+            Assert.Equal(intOther, CInt(Control_FormMainInputList(0, Today, False).InputItem1(0)))
+        End Using
     End Sub
 
     <Fact>
