@@ -126,6 +126,8 @@ Partial Class FormBudget
         '
         'LinkLabelDate
         '
+        ' Mono は文字より低いリンクラベルに何も描かず、中央寄せでは頭の文字を欠くため、主画面の日付と同じく文字に合わせる
+        Me.LinkLabelDate.AutoSize = True
         Me.LinkLabelDate.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.LinkLabelDate.LinkBehavior = System.Windows.Forms.LinkBehavior.HoverUnderline
         Me.LinkLabelDate.LinkColor = System.Drawing.Color.SteelBlue

@@ -351,6 +351,7 @@ Public Class FormBudget
         ' This header uses the calendar month of mdatSelectDate, while the year grid headers use
         ' the close month from gtypFncCloseDay.
         objTextBoxColumn.HeaderText = Month(mdatSelectDate) & "月予算"
+        objTextBoxColumn.CellTemplate = New DataGridViewBudgetCell
         objTextBoxColumn.DataPropertyName = "Budget"
         objTextBoxColumn.SortMode = DataGridViewColumnSortMode.NotSortable
         objTextBoxColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -419,6 +420,7 @@ Public Class FormBudget
             Type_CommonCloseDay = gtypFncCloseDay(ROI_FirstDate)
             objTextBoxColumn = New DataGridViewTextBoxColumn()
             objTextBoxColumn.HeaderText = Type_CommonCloseDay.CloseMonth & "月予算"
+            objTextBoxColumn.CellTemplate = New DataGridViewBudgetCell
             objTextBoxColumn.DataPropertyName = "M" & RoopCount & "Budget"
             objTextBoxColumn.SortMode = DataGridViewColumnSortMode.NotSortable
             objTextBoxColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -446,6 +448,19 @@ Public Class FormBudget
         mobjTableColMonthFirstDate.Add(0)
 
     End Sub
+
+    ''' <summary>
+    ''' 予算を入力するセル。Mono の DataGridView は CellValidating の前に入力をセルの今の値の型（Integer
+    ''' など）で解析し、数値でない入力は DataError で止まって CellValidating まで届かないため、Windows と
+    ''' 同じく列の ValueType（Object）で解析させる。
+    ''' </summary>
+    Private Class DataGridViewBudgetCell
+        Inherits DataGridViewTextBoxCell
+
+        Public Overrides Function ParseFormattedValue(ByVal formattedValue As Object, ByVal cellStyle As DataGridViewCellStyle, ByVal formattedValueTypeConverter As System.ComponentModel.TypeConverter, ByVal valueTypeConverter As System.ComponentModel.TypeConverter) As Object
+            Return MyBase.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, System.ComponentModel.TypeDescriptor.GetConverter(ValueType))
+        End Function
+    End Class
 #End Region
 
 #Region "月間DataGridView"

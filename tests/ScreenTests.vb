@@ -138,6 +138,52 @@ Public Class ScreenTests
         Assert.Equal(0, Control_FormBudget_OK().Status)
     End Sub
 
+    <Fact>
+    Public Sub BudgetGridRefusesANonNumberWithW103()
+        Book.OpenBook()
+        Dim strShown As String = ""
+        Using timMessage As New Timer, fomBudget As New FormBudget
+            ' W103 はモーダルの MessageBox で出るので、出たら題を控えて閉じる
+            timMessage.Interval = 100
+            AddHandler timMessage.Tick, Sub()
+                                            For Each fomOpen As Form In Application.OpenForms
+                                                If fomOpen.Text.StartsWith("W103") Then
+                                                    strShown = fomOpen.Text
+                                                    fomOpen.Close()
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End Sub
+            timMessage.Start()
+            fomBudget.Show()
+
+            ' 月間表の食費の当月予算に数値でない値を入れて確定すると、CellValidating が W103 を出して編集を続ける
+            Dim grdMonth As DataGridView = CType(fomBudget.Controls.Find("DataGridViewMonth", True)(0), DataGridView)
+            For Each rowBudget As DataGridViewRow In grdMonth.Rows
+                If CStr(rowBudget.Cells(0).Value) = "　食費" Then grdMonth.CurrentCell = rowBudget.Cells(4)
+            Next
+            Assert.True(grdMonth.BeginEdit(True))
+            grdMonth.EditingControl.Text = "abc"
+            Assert.False(grdMonth.EndEdit())
+            Assert.Equal("W103 - Telroro LifePlus", strShown)
+            Assert.True(grdMonth.IsCurrentCellInEditMode)
+            grdMonth.CancelEdit()
+            fomBudget.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BudgetMonthLabelIsAsHighAsItsText()
+        Book.OpenBook()
+        Using fomBudget As New FormBudget
+            fomBudget.Show()
+            ' 矢印の間の月度（Mono は文字より低いリンクラベルに何も描かない）
+            Dim lblDate As LinkLabel = CType(fomBudget.Controls.Find("LinkLabelDate", True)(0), LinkLabel)
+            Assert.True(lblDate.PreferredHeight <= lblDate.Height)
+            fomBudget.Close()
+        End Using
+    End Sub
+
 #End Region
 
 #Region "為替レート"
