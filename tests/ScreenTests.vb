@@ -158,7 +158,7 @@ Public Class ScreenTests
             fomBudget.Show()
 
             ' 月間表の食費の当月予算に数値でない値を入れて確定すると、CellValidating が W103 を出して編集を続ける
-            Dim grdMonth As DataGridView = CType(fomBudget.Controls.Find("DataGridViewMonth", True)(0), DataGridView)
+            Dim grdMonth As DataGridView = fomBudget.DataGridViewMonth
             For Each rowBudget As DataGridViewRow In grdMonth.Rows
                 If CStr(rowBudget.Cells(0).Value) = "　食費" Then grdMonth.CurrentCell = rowBudget.Cells(4)
             Next
@@ -178,7 +178,7 @@ Public Class ScreenTests
         Using fomBudget As New FormBudget
             fomBudget.Show()
             ' 矢印の間の月度（Mono は文字より低いリンクラベルに何も描かない）
-            Dim lblDate As LinkLabel = CType(fomBudget.Controls.Find("LinkLabelDate", True)(0), LinkLabel)
+            Dim lblDate As LinkLabel = fomBudget.LinkLabelDate
             Assert.True(lblDate.PreferredHeight <= lblDate.Height)
             fomBudget.Close()
         End Using
