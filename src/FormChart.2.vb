@@ -627,7 +627,7 @@ Partial Public Class FormChart
     Private Sub ToolStripMenuItemPeriod1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPeriod1.Click
         ' The choice is stored before mSubMenuListText and mSubChart_Main run, so the label
         ' refresh and the redraw both come after the new period is set. Periods are 1, 3, 6 or 12
-        ' months.
+        ' months, or 60 for all.
         gtypCommonFormChart.Period = 1
         Call mSubMenuListText()
         Call mSubChart_Main()

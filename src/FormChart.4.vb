@@ -510,7 +510,7 @@ Partial Public Class FormChart
 
     Private Sub ToolStripMenuItemPie_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemPie.Click
         ' Pie is kept as Pie only for charts 2 and 33. Chart 34 turns it into StackedSplineArea,
-        ' but mobjNumericFormat still returns percent for it.
+        ' so mobjNumericFormat returns currency for it.
         gtypCommonFormChart.Chart2 = DevExpress.XtraCharts.ViewType.Pie
 
         mSubViewTypeChange(False)

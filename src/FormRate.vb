@@ -225,8 +225,8 @@ Public Class FormRate
         ' Starts at 1, so entry 0 of the returned lists never reaches the grid. The count comes
         ' from InputID, so InputDate and InputRate must be at least as long.
         For i = 1 To typRtn.InputID.Count - 1
-            ' The hidden key column keeps the stored date. Later edits change only the date
-            ' column, so the key still identifies the stored record.
+            ' The hidden key column keeps the stored date. Each save writes the saved date back
+            ' into it, so the key still identifies the stored record.
             objDataTable.Rows.Add(typRtn.InputDate.Item(i), gstrFncFormatDate8(CDate(typRtn.InputDate.Item(i))), typRtn.InputRate.Item(i))
         Next
 

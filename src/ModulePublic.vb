@@ -902,8 +902,8 @@ Module ModulePublic
     End Function
 
     ''' <summary>
-    ''' GetInvalidFileNameChars includes the path separators, so a full path fails and only a bare
-    ''' name passes. An empty string returns True.
+    ''' GetInvalidFileNameChars, with "\" added, covers the path separators, so a full path fails and
+    ''' only a bare name passes. An empty string returns True.
     ''' </summary>
     Public Function gbooFncFileNameCheck(ByVal arg As String) As Boolean
 
