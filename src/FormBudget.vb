@@ -892,8 +892,8 @@ Public Class FormBudget
                 DataGridViewMonth.Rows(lintDelIndex).Cells(6).Value = decColumnAmount
             ' Year tab: the typed value lives in the year grid, so the month grid changes only
             ' when the edited month is the displayed month or the one before it. Both callers pass
-            ' Year(mdatSelectDate) as argYear, so the year test always passes and month matching
-            ' alone decides.
+            ' Year(mdatSelectDate) as argYear, so the year test always passes and the months
+            ' decide.
             Case mC_InputTab_Year
                 '年間より直接金額が入力された場合
                 If argYear = Year(mdatSelectDate) Then
@@ -981,11 +981,13 @@ Public Class FormBudget
                         DataGridViewMonth.Rows(lintDelIndex).Cells(mC_ColumnIndex_MonthZanAmoun).Value = decColumnAmount
                     Else
                         '表示月度の前月が入力月の場合
-                        If argMonth = Month(DateAdd(DateInterval.Month, -1, mdatSelectDate)) Then
+                        If argMonth = Month(DateAdd(DateInterval.Month, -1, mdatSelectDate)) AndAlso _
+                            CDate(mobjTableColMonthFirstDate(gintFncArrayListIndex(mobjTableColMonth, argMonth))) < gtypFncCloseDay(mdatSelectDate).MonthFirstDate Then
                             ' Compared with Month() of the date one calendar month back. For
                             ' example, a displayed March 31 gives February (2), and January gives
-                            ' 12. A match updates previous-month columns 1 to 3 with the same
-                            ' steps.
+                            ' 12. The column must also start before the displayed month, so the
+                            ' year's last month is not taken for the one before its first. A match
+                            ' updates previous-month columns 1 to 3 with the same steps.
                             lintDelIndex = gintFncArrayListIndex(mobjTableRowItem1, Item1Id)
                             DataGridViewMonth.Rows(lintDelIndex).Cells(mC_ColumnIndex_MonthZenBudgetAmount).Value = Amount
 
