@@ -99,7 +99,7 @@ Public Class FormCalendar
             End If
         Next Time
 
-        Dim DateArray(ResultArray.Count) As Date
+        Dim DateArray(ResultArray.Count - 1) As Date
         For LoopIndex = 0 To ResultArray.Count - 1
             DateArray(LoopIndex) = ResultArray(LoopIndex)
         Next LoopIndex
