@@ -38,6 +38,7 @@ Public Class FormChartFlagItem
         'コントロール実行結果確認
         If TypeL_FormChartFlagItem_Load.Status <> 0 Then
             Me.Close()
+            Exit Sub
         End If
 
         'チェックリストに費目データを設定する
