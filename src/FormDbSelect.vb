@@ -307,7 +307,7 @@ Public Class FormDbSelect
         marrShowOrder.RemoveAt(ListBoxDatabase.SelectedIndex)
 
         '自動起動無効
-        If marrId.Count = 0 Then
+        If marrId.Count = 0 OrElse (gintSettingAutoStartId <> 0 AndAlso gintFncArrayListIndex(marrId, gintSettingAutoStartId) = -1) Then
             gintSettingAutoStartId = 0
             CheckBoxAuto.Checked = False
         End If
