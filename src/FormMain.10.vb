@@ -146,6 +146,7 @@ Partial Public Class FormMain
         ' A status of 0 after the dialog closes causes reinitialization first and then a full
         ' reload, so the reload sees the new settings.
         obj.ShowDialog()
+        obj.Dispose()
         ' 終了
         If gtypCommonFormBudget.Status = 0 Then
             mSubFromInitialize()
@@ -594,6 +595,7 @@ Partial Public Class FormMain
         ' A status of 0 after the dialog closes causes reinitialization first and then a full
         ' reload.
         obj.ShowDialog()
+        obj.Dispose()
         ' 終了
         If gtypCommonFormInputAuto.Status = 0 Then
             ' 再表示処理
@@ -684,6 +686,7 @@ Partial Public Class FormMain
         ' A status of 0 after the dialog closes causes reinitialization first and then a full
         ' reload.
         obj.ShowDialog()
+        obj.Dispose()
         ' 終了
         If gtypCommonFormRate.Status = 0 Then
             ' 再表示処理
