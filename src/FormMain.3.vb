@@ -54,6 +54,7 @@ Partial Public Class FormMain
 
         objCell = DataGridViewInput.Item(4, RowIndex)
         If Item1Id = 0 Then
+            objCell.Items.Clear()
             objCell.Items.Add("")
         Else
             objCell.Items.Clear()
