@@ -676,11 +676,16 @@ Partial Public Class FormMain
                         e.CellStyle.ForeColor = Color.FromKnownColor(KnownColor.WindowText)
                     End If
                     'Decimalの桁数設定
-                    If mobjInputAssistCurrencyId.GetValues(DataGridViewInput.Rows(e.RowIndex).Cells(7).Value)(0) = 0 Then
+                    Try
+                        If mobjInputAssistCurrencyId.GetValues(DataGridViewInput.Rows(e.RowIndex).Cells(7).Value)(0) = 0 Then
+                            e.CellStyle.Format = "#,##0.##"
+                        Else
+                            e.CellStyle.Format = "#,##0.00"
+                        End If
+                    Catch
+                        '通貨が取得できない場合は既定の書式で表示する
                         e.CellStyle.Format = "#,##0.##"
-                    Else
-                        e.CellStyle.Format = "#,##0.00"
-                    End If
+                    End Try
                 Catch ex As Exception
                     'キャスト失敗時は0に置き換える
                     e.Value = 0D
