@@ -47,6 +47,7 @@ Partial Public Class FormMain
 
         ' 科目コードTo がNull  処理を終了する
         If IsDBNull(DataGridViewInputMove.Rows(e.RowIndex).Cells(2).Value) = True Then
+            Exit Sub
         Else
             ' 科目コードTo ="" のとき  処理を終了する
             If DataGridViewInputMove.Rows(e.RowIndex).Cells(2).Value = "" Then
