@@ -129,14 +129,14 @@ Partial Public Class FormMain
                 Else
                     ' 削除IDが０であればテーブルに追加ならOK
                     alWkList.Add(DataGridViewInput.SelectedRows(ii).Index)
-                    DataGridViewInput.Rows(ii).Tag = "DELETE"
+                    DataGridViewInput.SelectedRows(ii).Tag = "DELETE"
                 End If
             Else
                 ' Table（FromAccount=Table.AccountId（FromとToは同じFromAccountの内容））
                 typParameter = Control_FormMain_ToolStripMenuItemInputDelete_Click(DataGridViewInput.Rows(DataGridViewInput.SelectedRows(ii).Index).Cells(0).Value)
                 If typParameter.Status = 0 Then
                     alWkList.Add(DataGridViewInput.SelectedRows(ii).Index)
-                    DataGridViewInput.Rows(ii).Tag = "DELETE"
+                    DataGridViewInput.SelectedRows(ii).Tag = "DELETE"
                 Else
                     gobjFncMessage("E902", "Control_FormMain_ToolStripMenuItemInputDelete_Click", "", "")
                     ' On a failed delete the method returns before the removal loop. No selected
