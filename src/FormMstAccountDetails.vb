@@ -301,6 +301,7 @@ Public Class FormMstAccountDetails
                 gobjFncMessage("E902", "Control_FormMstAccountDetails_OK", "", "")
                 gtypCommonFormMstAccountDetails.Status = 1
                 Me.Close()
+                Exit Sub
         End Select
 
         gtypCommonFormMstAccountDetails.Status = 0  'ステータス状態を0にする。処理が終了したという判断に使う
