@@ -134,6 +134,7 @@ Public Class FormMstItem
                                 "Control_FormMstItem_ListBoxItem2Refresh", "", "")
                 gtypCommonFormMstItem.Status = 1
                 Me.Close()
+                Exit Sub
         End Select
 
         dtblItemList.Columns.Add("Id")
@@ -251,6 +252,7 @@ Public Class FormMstItem
                                 "Control_FormMstItem_Item1Delete", "", "")
                 gtypCommonFormMstItem.Status = 1
                 Me.Close()
+                Exit Sub
         End Select
 
         ' If the removed row was the last one, the old index is now past the end, so the row
@@ -365,6 +367,8 @@ Public Class FormMstItem
         gtypCommonFormMstItem2Details.Item1Id = CType(ListBoxItem1.SelectedValue, Integer)
         gtypCommonFormMstItem2Details.Item3Id = CType(ListBoxItem2.SelectedValue, Integer)
         ufrmDetail.ShowDialog()
+        ufrmDetail.Dispose()
+        ufrmDetail = Nothing
 
         ' The old index is reapplied only while it still exists in the refreshed list.
         If gtypCommonFormMstItem2Details.Status = 0 Then
@@ -421,6 +425,7 @@ Public Class FormMstItem
                                 "Control_FormMstItem_Item2Delete", "", "")
                 gtypCommonFormMstItem.Status = 1
                 Me.Close()
+                Exit Sub
         End Select
 
         ' The same rule applies to sub-items. This list can become empty, so Count is checked
@@ -520,6 +525,7 @@ Public Class FormMstItem
             gobjFncMessage("E902", "Control_FormMstItem1_Sort", "", "")
             gtypCommonFormMstAccount.Status = 1
             Me.Close()
+            Exit Sub
         End If
 
         ' The bound table is adjusted in place using the two row indices instead of being
@@ -572,6 +578,7 @@ Public Class FormMstItem
             gobjFncMessage("E902", "Control_FormMstItem1_Sort", "", "")
             gtypCommonFormMstAccount.Status = 1
             Me.Close()
+            Exit Sub
         End If
 
         gSubChengeTataTable(udtblItem, intListBoxItem1Index, intListBoxItem1Index + 1)
@@ -607,6 +614,7 @@ Public Class FormMstItem
             gobjFncMessage("E902", "Control_FormMstItem2_Sort", "", "")
             gtypCommonFormMstAccount.Status = 1
             Me.Close()
+            Exit Sub
         End If
 
         gSubChengeTataTable(udtblItem, intListBoxItem2Index, intListBoxItem2Index - 1)
@@ -642,6 +650,7 @@ Public Class FormMstItem
             gobjFncMessage("E902", "Control_FormMstItem2_Sort", "", "")
             gtypCommonFormMstAccount.Status = 1
             Me.Close()
+            Exit Sub
         End If
 
         gSubChengeTataTable(udtblItem, intListBoxItem2Index, intListBoxItem2Index + 1)
