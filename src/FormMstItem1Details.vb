@@ -84,6 +84,7 @@ Public Class FormMstItem1Details
         Else
             gtypCommonFormMstItem1Details.Status = 1
             Me.Close()
+            Exit Sub
         End If
 
         ' Status 0 tells the caller that the save went through.
@@ -94,7 +95,7 @@ Public Class FormMstItem1Details
 
     Private Sub ButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
         'キャンセル
-        gtypCommonFormMstAccountDetails.Status = 1 ' Alarm/1
+        gtypCommonFormMstItem1Details.Status = 1 ' Alarm/1
         Me.Close()
     End Sub
 
