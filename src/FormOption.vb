@@ -257,7 +257,7 @@ Public Class FormOption
             Return
         End If
         ' Painting the whole bound white first clears what was drawn there before.
-        e.Graphics.FillRectangle(New SolidBrush(Color.White), _
+        e.Graphics.FillRectangle(Brushes.White, _
                                  e.Bounds)
         Dim clor As Color = DirectCast(DirectCast(sender, ComboBox).Items(e.Index), Color)
         Dim bshColorRectangle As New SolidBrush(clor)
@@ -285,6 +285,7 @@ Public Class FormOption
             pen.Dispose()
         End If
         bshColorRectangle.Dispose()
+        bshFontColor.Dispose()
     End Sub
 
     Private Sub ButtonOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOk.Click
@@ -310,6 +311,8 @@ Public Class FormOption
         ' -1 marks that no existing row is being edited. Update passes the selected row instead.
         gtypCommonFormHoliday.SelectIndex = -1
         fomHoliday.ShowDialog()
+        fomHoliday.Dispose()
+        fomHoliday = Nothing
 
         If gtypCommonFormHoliday.Status <> 0 Then
             Return
