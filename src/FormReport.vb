@@ -10,13 +10,14 @@ Public Class FormReport
         mSubFormPositionLoad(Me)
 
         '日付デフォルト(現在日付)の設定
+        RemoveHandler DateTimePickerSelectDate.ValueChanged, AddressOf DateTimePickerSelectDate_ValueChanged
         DateTimePickerSelectDate.Value = Today
+        AddHandler DateTimePickerSelectDate.ValueChanged, AddressOf DateTimePickerSelectDate_ValueChanged
 
         ' With no sorter, Items.Add appends, so Items(i) in the refresh loop is always the row
         ' just added.
         ListViewAccount.ListViewItemSorter = Nothing
-        ' Clear removes columns as well as items, including any rows the date assignment above may
-        ' already have produced through ValueChanged.
+        ' Clear removes columns as well as items.
         ListViewAccount.Clear()
         ListViewAccount.Columns.Clear()
         ListViewAccount.Columns.Add("口座", 150, HorizontalAlignment.Left)
