@@ -72,6 +72,7 @@ Partial Public Class FormSchedule
         If typStruct.Status = ModuleControl.EnumStatusType.Success Then
             Exit Sub
         End If
+        gobjFncMessage("E902", "Control_FormSchedule_CommentUpdate", "", "")
 
     End Sub
 #End Region
