@@ -807,7 +807,7 @@ Public Class FormSearch
                                     If DataGridViewResultMove.Rows(e.RowIndex).Cells(7).Value = 0 Then       ' 元通貨ID
                                         e.CellStyle.Format = "#,##0.##"
                                     Else
-                                        e.CellStyle.Format = "#,###.00"
+                                        e.CellStyle.Format = "#,##0.00"
                                     End If
                                 End If
                             Case 5
@@ -818,7 +818,7 @@ Public Class FormSearch
                                     If DataGridViewResultMove.Rows(e.RowIndex).Cells(8).Value = 0 Then       ' 先通貨ID
                                         e.CellStyle.Format = "#,##0.##"
                                     Else
-                                        e.CellStyle.Format = "#,###.00"
+                                        e.CellStyle.Format = "#,##0.00"
                                     End If
                                 End If
 
