@@ -113,7 +113,6 @@ Partial Module ModuleControl
         Else
             TYPC_FormMain_Load.InitializeFlag = False
         End If
-        TYPC_FormMain_Load.SelectDefaultItem = CBool(TYPM_SELECT_MstGeneral.Number1)
 
         '------------------------------------------
         '汎用マスタのデータを取得
@@ -132,7 +131,6 @@ Partial Module ModuleControl
         Else
             TYPC_FormMain_Load.ToolBarFlag = False
         End If
-        TYPC_FormMain_Load.SelectDefaultItem = CBool(TYPM_SELECT_MstGeneral.Number1)
 
         '------------------------------------------
         '残高データ(自動記録データ)を取得
