@@ -719,6 +719,7 @@ Partial Module ModuleControl
         ''処理ステータス設定   					    　　　　　　　　　　　　　　　　　@@@@@＠＠＠＠
 
         typFrmArg.Status = Status_0_Normal
+        Return typFrmArg
 
     End Function
 
@@ -754,6 +755,7 @@ Partial Module ModuleControl
         ''処理ステータス設定   					    　　　　　　　　　　　　　　　　　@@@@@＠＠＠＠
 
         typFrmArg.Status = Status_0_Normal
+        Return typFrmArg
 
     End Function
 
@@ -837,6 +839,7 @@ Partial Module ModuleControl
 
         '	'//　処理ステータス設定														@@@@@
         typFrmArg.Status = Status_0_Normal
+        Return typFrmArg
     End Function
 
 
@@ -969,6 +972,7 @@ Partial Module ModuleControl
 
         '	'//　処理ステータス設定														@@@@@
         typFrmArg.Status = Status_0_Normal
+        Return typFrmArg
     End Function
 
 
