@@ -62,6 +62,14 @@ Partial Module ModuleControl
                 Return result
         End Select
 
+        Select Case typCommandResult.Status
+            Case 0
+            Case Else
+                gadoTransaction.Rollback()
+                gadoTransaction.Dispose()
+                Return result
+        End Select
+
         gadoTransaction.Commit()
         gadoTransaction.Dispose()
 
@@ -128,6 +136,8 @@ Partial Module ModuleControl
         Dim i1Max As Integer
         Dim i2Max As Integer
 
+        result.Status = 9
+
         typSelectMstItem1 = Model_SelectMstItem1(CInt(Item1))
         With typSelectMstItem1
             Select Case .Status
@@ -171,7 +181,7 @@ Partial Module ModuleControl
         For i1 = 0 To typSelectMstItem1List.Id.Count - 1
             If typSelectMstItem1List.ItemChartFlag.Item(i1) = 0 Then result.AllShowItem = False
             typSelectMstItem2List = Model_SelectMstitem2List(CInt(typSelectMstItem1List.Id.Item(i1)))
-            With typSelectMstItem1List
+            With typSelectMstItem2List
                 Select Case .Status
                     Case 0
                     Case Else
@@ -199,12 +209,14 @@ Partial Module ModuleControl
         '*** 初期化 ***
         Dim typSelectAccountList As TypeM_SelectAccountList = Nothing
 
+        result.Status = 9
+
         typSelectAccountList = Model_SelectAccountList()
         With typSelectAccountList
             Select Case .Status
                 Case 0
                 Case Else
-                    Exit Function
+                    Return result
             End Select
         End With
 
@@ -225,12 +237,14 @@ Partial Module ModuleControl
         '*** 初期化 ***
         Dim typSelectMstItem1List As TypeM_SelectMstitem1List = Nothing
 
+        result.Status = 9
+
         typSelectMstItem1List = Model_SelectMstitem1List(10)
         With typSelectMstItem1List
             Select Case .Status
                 Case 0
                 Case Else
-                    Exit Function
+                    Return result
             End Select
         End With
 
