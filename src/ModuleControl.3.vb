@@ -486,6 +486,18 @@ Control_FormInputAuto_ListViewMainRefresh_Err:
     End Function
 
     ''' <summary>
+    ''' Returns a CSV field, enclosed in double quotes with inner quotes doubled when the text
+    ''' contains a comma, a quote or a line break.
+    ''' </summary>
+    Private Function mstrCsvField(ByVal Value As Object) As String
+        Dim StrValue As String = If(Value Is Nothing, "", Value.ToString())
+        If StrValue.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            StrValue = """" & StrValue.Replace("""", """""") & """"
+        End If
+        Return StrValue
+    End Function
+
+    ''' <summary>
     ''' Writes the grid for the chosen tab to a CSV file. Tab 0 exports the transaction grid and any
     ''' other value exports the transfer grid. The result Status is 0 on success and 9 when writing
     ''' throws.
@@ -540,17 +552,17 @@ Control_FormInputAuto_ListViewMainRefresh_Err:
 
                         ' Columns 2, 3 and 7 hold ids, so the item-1, item-2 and account names are
                         ' written in their place. The amount in column 5 is passed through
-                        ' mstrValue. Every other cell is written as it stands.
+                        ' mstrValue. Every field goes through mstrCsvField.
                         outFile.WriteLine("{0},{1},{2},{3},{4},{5},{6},{7},{8}", _
-                                          dgvDataGridViewInput.Rows(i).Cells(1).Value, _
-                                          typM_SelectMstItem1.ItemName, _
-                                          typM_SelectMstItem2.Item2Name, _
-                                          dgvDataGridViewInput.Rows(i).Cells(4).Value, _
-                                          mstrValue(dgvDataGridViewInput.Rows(i).Cells(5).Value), _
-                                          dgvDataGridViewInput.Rows(i).Cells(6).Value, _
-                                          typM_SelectMstAccount.AccountName, _
-                                          dgvDataGridViewInput.Rows(i).Cells(8).Value, _
-                                          dgvDataGridViewInput.Rows(i).Cells(9).Value)
+                                          mstrCsvField(dgvDataGridViewInput.Rows(i).Cells(1).Value), _
+                                          mstrCsvField(typM_SelectMstItem1.ItemName), _
+                                          mstrCsvField(typM_SelectMstItem2.Item2Name), _
+                                          mstrCsvField(dgvDataGridViewInput.Rows(i).Cells(4).Value), _
+                                          mstrCsvField(mstrValue(dgvDataGridViewInput.Rows(i).Cells(5).Value)), _
+                                          mstrCsvField(dgvDataGridViewInput.Rows(i).Cells(6).Value), _
+                                          mstrCsvField(typM_SelectMstAccount.AccountName), _
+                                          mstrCsvField(dgvDataGridViewInput.Rows(i).Cells(8).Value), _
+                                          mstrCsvField(dgvDataGridViewInput.Rows(i).Cells(9).Value))
                     End If
                 Next
             Else
@@ -592,6 +604,7 @@ Control_FormInputAuto_ListViewMainRefresh_Err:
             outFile.Close()
         Catch ex As Exception
             ' Any exception while creating or writing the file is reported only as Status 9.
+            If outFile IsNot Nothing Then outFile.Close()
             typC_Common.Status = 9
             Return (typC_Common)
         End Try
