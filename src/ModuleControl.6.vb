@@ -827,9 +827,19 @@ Partial Module ModuleControl
 
             typUpdateMstItem2.Id = typArg.Item3Id
             typUpdateMstItem2.Item1Id = typArg.Item1Id
-            ' Item2Id and AccountId always come from the stored row. Only the parent, name,
-            ' comment and chart flag take values from the form.
+            ' AccountId always comes from the stored row. Item2Id is kept from the stored row unless
+            ' the parent changes, when it is numbered after the highest Item2Id of the new parent.
+            ' Only the parent, name, comment and chart flag take values from the form.
             typUpdateMstItem2.Item2Id = typSelectMstItem2.Item2Id
+            If typArg.Item1Id <> typSelectMstItem2.Item1Id Then
+                'Item2Id Max取得(MstItem2)
+                typSelectMaxItem2IdMstItem2 = Model_SelectMaxItem2IdMstItem2(typArg.Item1Id)
+                If typSelectMaxItem2IdMstItem2.Status = 0 Then
+                Else
+                    Return typResult
+                End If
+                typUpdateMstItem2.Item2Id = typSelectMaxItem2IdMstItem2.Id + 1
+            End If
             typUpdateMstItem2.Item2Name = typArg.ItemName
             typUpdateMstItem2.AccountId = typSelectMstItem2.AccountId
             typUpdateMstItem2.ShowOrder = typSelectMstItem2.ShowOrder
