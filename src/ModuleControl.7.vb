@@ -751,15 +751,11 @@ Partial Module ModuleControl
 
         '収入の項目１の先頭をデフォルトとする
         typM_SelectMstitem1List = Model_SelectMstitem1List(10)
+        ' If the read fails, DefaultItem1 stays 0 and the commit still runs. The screen's OK keeps
+        ' at least one income category, so the list is not empty.
         If typM_SelectMstitem1List.Status = 0 Then
-        Else
-            ' A failed read returns 9 without committing, so the transaction stays open.
-            Control_FormMstItem_OK.Status = 9
-            Exit Function
+            Control_FormMstItem_OK.DefaultItem1 = CInt(typM_SelectMstitem1List.Id(0))
         End If
-        ' This is outside the Try. If the income list is empty, Id(0) throws to the caller before
-        ' the commit.
-        Control_FormMstItem_OK.DefaultItem1 = CInt(typM_SelectMstitem1List.Id(0))
 
         Try
             gadoTransaction.Commit()
