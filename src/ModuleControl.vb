@@ -486,6 +486,7 @@ Partial Module ModuleControl
         If typResultSelectMstGeneral.Status = C_STATUS_0 Then
             '正常終了
         Else
+            Model_CommonConnectionClose()
             Return typC_Common
         End If
         'Close connectionDB
@@ -582,6 +583,9 @@ Partial Module ModuleControl
             If typM_CommonSelectBackupFileVersion.Status = C_STATUS_0 Then
                 '正常終了
             Else
+                typM_CommonConnectionOpenPassword_Backup.Connection.Close()
+                typM_CommonConnectionOpenPassword_Backup.Connection.Dispose()
+                Model_CommonConnectionClose()
                 Return typC_Common
             End If
 
@@ -594,6 +598,9 @@ Partial Module ModuleControl
             If typResultModel_CommonRestore_dataLoad.Status = C_STATUS_0 Then
                 '正常終了
             Else
+                typM_CommonConnectionOpenPassword_Backup.Connection.Close()
+                typM_CommonConnectionOpenPassword_Backup.Connection.Dispose()
+                Model_CommonConnectionClose()
                 Return typC_Common
             End If
 
