@@ -2,6 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Data.OleDb
+Imports System.Globalization
 Imports System.Text
 
 ''' <summary>
@@ -112,7 +113,7 @@ Module ModuleModelInsert
                 ' The date is concatenated between # marks, so the statement carries a date
                 ' literal rather than a quoted string. A Date field that was never set holds 1
                 ' January 0001 and is written as that value.
-                .Append(" #" & ArgData.NextDate & "#,")       'NEXTDATE      
+                .Append(" #" & ArgData.NextDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,")       'NEXTDATE      
                 .Append(" " & ArgData.AmountFrom & ",")       'AMOUNTFROM    
                 .Append(" " & ArgData.AmountTo & ",")         'AMOUNTTO   
                 .Append(" " & ArgData.Quantity & ",")         'QUANTITY     
@@ -158,6 +159,7 @@ Module ModuleModelInsert
         Catch ex As Exception
             ' Returning inside the Catch skips the success assignment below, so the caller
             ' receives Status 9.
+            cmmCommand.Dispose()
             Return MyReturn
         End Try
 
@@ -299,6 +301,7 @@ Module ModuleModelInsert
             cmmCommand.Dispose()
 
         Catch ex As Exception
+            cmmCommand.Dispose()
             Return MyReturn
         End Try
 
@@ -1008,6 +1011,7 @@ Module ModuleModelInsert
             cmmCommand.Dispose()
 
         Catch ex As Exception
+            cmmCommand.Dispose()
             Return MyReturn
         End Try
 
