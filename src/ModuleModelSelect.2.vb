@@ -84,6 +84,7 @@ Partial Module ModuleModelSelect
             cmdDB.Dispose()
             Model_SelectTrnAutoInputMove = udtReturn
         Catch ex As Exception
+            If Not dtrMeisai Is Nothing Then dtrMeisai.Close()
             ' The same structure comes back on success, no data and error, so callers must check
             ' Status before using the fields.
             Model_SelectTrnAutoInputMove = udtReturn
@@ -168,6 +169,7 @@ Partial Module ModuleModelSelect
             cmdDB.Dispose()
             Model_SelectTrnAutoInput = udtReturn
         Catch ex As Exception
+            If Not dtrMeisai Is Nothing Then dtrMeisai.Close()
             Model_SelectTrnAutoInput = udtReturn
         End Try
 
