@@ -358,6 +358,8 @@ Partial Module ModuleModelSelect
             '処理中にエラーが発生した場合の処理
         Catch ex As Exception
 
+            If mAdoDataReader IsNot Nothing Then mAdoDataReader.Close()  'DataReaderクローズ
+
             '戻り値設定
             mAdoRtn = mAdoBuf
 
@@ -829,6 +831,8 @@ Partial Module ModuleModelSelect
             '処理中にエラーが発生した場合の処理
         Catch ex As Exception
 
+            If mAdoDataReader IsNot Nothing Then mAdoDataReader.Close()  'DataReaderクローズ
+
             '戻り値設定
             mAdoRtn = mAdoBuf
 
@@ -920,6 +924,8 @@ Partial Module ModuleModelSelect
 
             '処理中にエラーが発生した場合の処理
         Catch ex As Exception
+
+            If mAdoDataReader IsNot Nothing Then mAdoDataReader.Close()  'DataReaderクローズ
 
             '戻り値設定
             mAdoRtn = mAdoBuf
