@@ -70,6 +70,7 @@ Partial Module ModuleModelSelect
 
             Return typM_SelectMstGeneral
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Close()
             Return typM_SelectMstGeneral
         End Try
     End Function
@@ -130,6 +131,7 @@ Partial Module ModuleModelSelect
 
             Return typM_SelectMstGoods
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Close()
             Return typM_SelectMstGoods
         End Try
     End Function
@@ -184,6 +186,7 @@ Partial Module ModuleModelSelect
 
             Return typM_SelectMstShop
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Close()
             Return typM_SelectMstShop
         End Try
     End Function
@@ -378,6 +381,7 @@ Partial Module ModuleModelSelect
 
             Return typM_SelectTrnBalance
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Close()
             Return typM_SelectTrnBalance
         End Try
     End Function
@@ -455,6 +459,7 @@ Partial Module ModuleModelSelect
 
             Return typM_SelectTrnBalance_BaseLinkID
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Close()
             Return typM_SelectTrnBalance_BaseLinkID
         End Try
     End Function
