@@ -3,6 +3,7 @@ Option Explicit On
 
 Imports System.Data.OleDb
 Imports System.Text
+Imports System.Globalization
 
 Partial Module ModuleModelSelect
 
@@ -101,9 +102,9 @@ Partial Module ModuleModelSelect
                 .Append("                 MSTASSETS")
                 .Append("             WHERE")
                 ' Both date bounds are inclusive.
-                .Append("                 TRNBALANCE.BALANCEDATE   >= #" & SelectFromDate & _
+                .Append("                 TRNBALANCE.BALANCEDATE   >= #" & SelectFromDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & _
                                                                     "#    AND")
-                .Append("                 TRNBALANCE.BALANCEDATE   <= #" & SelectToDate & _
+                .Append("                 TRNBALANCE.BALANCEDATE   <= #" & SelectToDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & _
                                                                     "#      AND")
                 .Append("                 TRNBALANCE.ACCOUNTIDFROM  =  MSTASSETS.ACCOUNTID        AND")
                 .Append("                 MSTASSETS.ASSETSKBN       =  10                         AND")
@@ -228,9 +229,9 @@ Partial Module ModuleModelSelect
                 .Append("                 TRNCURRENCY,")
                 .Append("                 MSTASSETS")
                 .Append("             WHERE")
-                .Append("                 TRNBALANCE.BALANCEDATE >= #" & SelectFromDate & _
+                .Append("                 TRNBALANCE.BALANCEDATE >= #" & SelectFromDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & _
                                                                   "#      AND")
-                .Append("                 TRNBALANCE.BALANCEDATE <= #" & SelectToDate & _
+                .Append("                 TRNBALANCE.BALANCEDATE <= #" & SelectToDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & _
                                                                   "#        AND")
                 .Append("                 TRNBALANCE.ACCOUNTIDFROM  =  MSTASSETS.ACCOUNTID        AND")
                 .Append("                 MSTASSETS.ASSETSKBN       =  10                         AND")
@@ -430,9 +431,9 @@ Partial Module ModuleModelSelect
                 .Append("                 TRNCURRENCY,")
                 .Append("                 MSTASSETS")
                 .Append("             WHERE")
-                .Append("                 TRNBALANCE.BALANCEDATE   >= #" & SelectFromDate & _
+                .Append("                 TRNBALANCE.BALANCEDATE   >= #" & SelectFromDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & _
                                                                     "#    AND")
-                .Append("                 TRNBALANCE.BALANCEDATE   <= #" & SelectToDate & _
+                .Append("                 TRNBALANCE.BALANCEDATE   <= #" & SelectToDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & _
                                                                     "#      AND")
                 .Append("                 TRNBALANCE.ACCOUNTIDFROM  =  MSTASSETS.ACCOUNTID        AND")
                 .Append("                 MSTASSETS.ASSETSKBN       =  10                         AND")
