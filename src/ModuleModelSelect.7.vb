@@ -492,6 +492,7 @@ Partial Module ModuleModelSelect
             Model_SelectGoodsNameSelect = retValue
 
         Catch ex As Exception
+            If dbReader IsNot Nothing Then dbReader.Close()
             Model_SelectGoodsNameSelect = retValue
         End Try
     End Function
