@@ -11,7 +11,7 @@ Partial Module ModuleModelSelect
     ''' </summary>
     Public Function Model_SelectMstGoodsList(ByVal Item1Id As Integer, ByVal Item2Id As Integer) As TypeM_SelectMstGoodsList
         Dim adoCommand As New OleDbCommand
-        Dim adoReder As OleDbDataReader
+        Dim adoReder As OleDbDataReader = Nothing
         Dim sb As New StringBuilder
         Dim Ret As New TypeM_SelectMstGoodsList
 
@@ -79,6 +79,7 @@ Partial Module ModuleModelSelect
         Catch ex As Exception
             ' The lists may already hold some rows if a read fails partway through, so callers
             ' should check Status before using them.
+            If adoReder IsNot Nothing Then adoReder.Close()
             Model_SelectMstGoodsList = Ret
             Exit Function
         End Try
