@@ -820,6 +820,7 @@ Partial Module ModuleModelSelect
             Return ReturnStructure
 
         Catch Ex As Exception
+            If MyReader IsNot Nothing Then MyReader.Close()
             'エラーメッセージ
 
             'MODULE処理終了
@@ -910,6 +911,7 @@ Partial Module ModuleModelSelect
             Return ReturnStructure
 
         Catch Ex As Exception
+            If MyReader IsNot Nothing Then MyReader.Close()
             'エラーメッセージ
 
             'MODULE処理終了
