@@ -1522,12 +1522,12 @@ Module ModuleModelUpdate
             With strSQL
                 .Append(" update MSTGENERAL set ")
                 .Append("        KBNNM       ='" & gstrFncReplaceString(ArgData.Name) & "',")
-                .Append("        DATAN1      = " & ArgData.ShowOrder & ",")
-                .Append("        DATAN2      = " & ArgData.ShowOrder & ",")
-                .Append("        DATAN3      = " & ArgData.ShowOrder & ",")
-                .Append("        DATAS1      ='" & gstrFncReplaceString(CStr(ArgData.ShowOrder)) & "',")
-                .Append("        DATAS2      ='" & gstrFncReplaceString(CStr(ArgData.ShowOrder)) & "',")
-                .Append("        DATAS3      ='" & gstrFncReplaceString(CStr(ArgData.ShowOrder)) & "',")
+                .Append("        DATAN1      = " & ArgData.Number1 & ",")
+                .Append("        DATAN2      = " & ArgData.Number2 & ",")
+                .Append("        DATAN3      = " & ArgData.Number3 & ",")
+                .Append("        DATAS1      ='" & gstrFncReplaceString(ArgData.String1) & "',")
+                .Append("        DATAS2      ='" & gstrFncReplaceString(ArgData.String2) & "',")
+                .Append("        DATAS3      ='" & gstrFncReplaceString(ArgData.String3) & "',")
                 .Append("        SHOWORDER   = " & ArgData.ShowOrder)
                 .Append(" where ")
                 ' GENERALCODE and KBNID together select the row. The code is compared as quoted
