@@ -1135,7 +1135,7 @@ Module ModulePublic
     ''' <summary>
     ''' Rounds half away from zero at iDigits decimals. 2.345 with 2 digits gives 2.35, and -2.345
     ''' gives -2.35. A negative iDigits rounds to tens and above, so 1234 with -1 gives 1230. dCoef
-    ''' is a Double, so the arithmetic runs in Double.
+    ''' is a Decimal, so the arithmetic runs in Decimal.
     ''' </summary>
     Public Function ToHalfAdjust(ByVal dValue As Decimal, ByVal iDigits As Integer) As Decimal
 
@@ -1144,13 +1144,13 @@ Module ModulePublic
         ' 返却：
         ' 備考：
 
-        Dim dCoef = System.Math.Pow(10, iDigits)
+        Dim dCoef As Decimal = CDec(System.Math.Pow(10, iDigits))
 
         If dValue > 0 Then
-            Return System.Math.Floor((dValue * dCoef) + 0.5) / dCoef
+            Return System.Math.Floor((dValue * dCoef) + 0.5D) / dCoef
         Else
             ' Zero also takes this branch, and Ceiling(-0.5) gives 0.
-            Return System.Math.Ceiling((dValue * dCoef) - 0.5) / dCoef
+            Return System.Math.Ceiling((dValue * dCoef) - 0.5D) / dCoef
         End If
     End Function
 
