@@ -259,7 +259,7 @@ Module ModuleModelInsert
                 .Append(" " & ArgData.AutoInputId & ",")  'AUTOINPUTID  
                 ' NextDate again becomes a # date literal; an unset value goes in as 1 January
                 ' 0001.
-                .Append(" #" & ArgData.NextDate & "#,")   'NEXTDATE     
+                .Append(" #" & ArgData.NextDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,")   'NEXTDATE     
                 .Append(" " & ArgData.Item1Id & ",")      'ITEM1ID      
                 .Append(" " & ArgData.Item2Id & ",")      'ITEM2ID      
                 .Append(" " & ArgData.GoodsId & ",")      'GOODSID      
@@ -981,7 +981,7 @@ Module ModuleModelInsert
             strSQL = strSQL & "COMMENT "        'COMMENT       
             strSQL = strSQL & ") values ("
             strSQL = strSQL & "" & ArgData.Id & ","           'ID            
-            strSQL = strSQL & "#" & ArgData.BalanceDate & "#," 'BALANCEDATE   
+            strSQL = strSQL & "#" & ArgData.BalanceDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#," 'BALANCEDATE   
             strSQL = strSQL & "" & ArgData.BalanceKbn & ","   'BALANCEKBN    
             strSQL = strSQL & "" & ArgData.Item1Id & ","      'ITEM1ID       
             strSQL = strSQL & "" & ArgData.Item2Id & ","      'ITEM2ID       
@@ -998,7 +998,7 @@ Module ModuleModelInsert
             strSQL = strSQL & "" & ArgData.LinkId & ","         'LINKID        
             ' DebitDate is always part of the statement, so there is no case where the column is
             ' left out.
-            strSQL = strSQL & "#" & ArgData.DebitDate & "#,"    'DEBITDATE     
+            strSQL = strSQL & "#" & ArgData.DebitDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,"    'DEBITDATE     
             strSQL = strSQL & "'" & gstrFncReplaceString(ArgData.Comment) & "')" 'COMMENT        
 
             cmmCommand.Connection = gadoConnection
@@ -1053,7 +1053,7 @@ Module ModuleModelInsert
             strSQL = strSQL & "COMMENT "      'COMMENT       
             strSQL = strSQL & ") values ("
             strSQL = strSQL & "" & ArgData.Id & ","           'ID            
-            strSQL = strSQL & "#" & ArgData.ScDate & "#,"     'SCDATE        
+            strSQL = strSQL & "#" & ArgData.ScDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,"     'SCDATE        
             strSQL = strSQL & "'" & gstrFncReplaceString(ArgData.Comment) & "')" 'COMMENT        
 
             cmmCommand.Connection = gadoConnection
@@ -1110,7 +1110,7 @@ Module ModuleModelInsert
             strSQL = strSQL & "RATE            "     'RATE           
             strSQL = strSQL & ") values ("
             strSQL = strSQL & "" & ArgData.CurrencyId & "," 'CURRENCYID     
-            strSQL = strSQL & "#" & ArgData.ApplicationDate & "#,"  'APPLICATIONDATE
+            strSQL = strSQL & "#" & ArgData.ApplicationDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,"  'APPLICATIONDATE
             strSQL = strSQL & "" & ArgData.Rate & ")"               'RATE           
 
             cmmCommand.Connection = gadoConnection

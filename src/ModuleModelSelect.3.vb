@@ -1,4 +1,5 @@
 Imports System.Data.OleDb
+Imports System.Globalization
 Imports System.Text
 
 Partial Module ModuleModelSelect
@@ -284,7 +285,7 @@ Partial Module ModuleModelSelect
                 ' database between # delimiters. That text must be one the database reads as the
                 ' same day. A time part other than midnight is carried into the literal and must
                 ' then match BALANCEDATE exactly.
-                .Append(" where  BALANCEDATE =#" & DebitDate & "#")
+                .Append(" where  BALANCEDATE =#" & DebitDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#")
                 .Append("   and  ACCOUNTIDTO = " & AccountId)
                 ' Only rows with AUTOINPUT 1 that pay into the account through ACCOUNTIDTO match;
                 ' rows where the account is ACCOUNTIDFROM do not. There is no ORDER BY, so when
@@ -424,7 +425,7 @@ Partial Module ModuleModelSelect
                 .Append("         WHERE")
                 ' The same date-literal rule applies as for the other # comparisons: the text form
                 ' of BaseDate must be read by the database as the intended date.
-                .Append("            TRNCURRENCY.APPLICATIONDATE <= #" & BaseDate & "#")
+                .Append("            TRNCURRENCY.APPLICATIONDATE <= #" & BaseDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#")
                 .Append("         GROUP BY")
                 .Append("            CURRENCYID")
                 .Append("         ) AS TCR2")
@@ -696,7 +697,7 @@ Partial Module ModuleModelSelect
                 .Append(" from     TRNCALENDAR")
                 ' SCDATE is matched by equality. If several calendar rows share the date, all are
                 ' read and the fields of the last one read are returned.
-                .Append(" where    SCDATE = #" & ScDate & "#")
+                .Append(" where    SCDATE = #" & ScDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#")
 
             End With
 
