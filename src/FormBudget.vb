@@ -101,6 +101,7 @@ Public Class FormBudget
         Else
             gtypCommonFormBudget.Status = 9
             Me.Close()
+            Exit Sub
         End If
 
         '表示月度の初期値設定

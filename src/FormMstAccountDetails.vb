@@ -67,6 +67,7 @@ Public Class FormMstAccountDetails
 
             gtypCommonFormMstAccountDetails.Status = 1
             Me.Close()
+            Exit Sub
 
         End If
 

@@ -17,6 +17,7 @@ Public Class FormMstItem1Details
         Else
             gtypCommonFormMstItem1Details.Status = 1
             Me.Close()
+            Exit Sub
         End If
 
         ' The order of these two items sets index 0 to income and 1 to expense, which both load

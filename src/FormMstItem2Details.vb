@@ -81,6 +81,7 @@ Public Class FormMstItem2Details
             Case Else
                 gtypCommonFormMstItem2Details.Status = 1
                 Me.Close()
+                Exit Sub
         End Select
 
         ComboBoxItem1.Items.Clear()

@@ -21,6 +21,7 @@ Public Class FormMstShopDetails
             'クラス変数を一旦初期化
             gtypCommonFormMstShopDetails.Status = 1
             Me.Close()
+            Exit Sub
         End If
 
         ' ShopId 0 is a new shop, so the fields start blank instead of using the loaded values.
