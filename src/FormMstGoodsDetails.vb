@@ -36,9 +36,10 @@ Public Class FormMstGoodsDetails
 
             Case Else              ' 処理ステータスの判定（その他）
 
-                gtypCommonFormMstItem1Details.Status = C_STS_ERROR
+                gtypCommonFormMstGoodsDetails.Status = C_STS_ERROR
 
                 Me.Close()
+                Exit Sub
 
         End Select
 
@@ -157,6 +158,7 @@ Public Class FormMstGoodsDetails
                 gtypCommonFormMstGoodsDetails.Status = C_STS_ERROR
 
                 Me.Close()
+                Exit Sub
 
         End Select
 
