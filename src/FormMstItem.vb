@@ -523,7 +523,7 @@ Public Class FormMstItem
 
         Else
             gobjFncMessage("E902", "Control_FormMstItem1_Sort", "", "")
-            gtypCommonFormMstAccount.Status = 1
+            gtypCommonFormMstItem.Status = 1
             Me.Close()
             Exit Sub
         End If
@@ -576,7 +576,7 @@ Public Class FormMstItem
 
         Else
             gobjFncMessage("E902", "Control_FormMstItem1_Sort", "", "")
-            gtypCommonFormMstAccount.Status = 1
+            gtypCommonFormMstItem.Status = 1
             Me.Close()
             Exit Sub
         End If
@@ -612,7 +612,7 @@ Public Class FormMstItem
 
         Else
             gobjFncMessage("E902", "Control_FormMstItem2_Sort", "", "")
-            gtypCommonFormMstAccount.Status = 1
+            gtypCommonFormMstItem.Status = 1
             Me.Close()
             Exit Sub
         End If
@@ -648,7 +648,7 @@ Public Class FormMstItem
 
         Else
             gobjFncMessage("E902", "Control_FormMstItem2_Sort", "", "")
-            gtypCommonFormMstAccount.Status = 1
+            gtypCommonFormMstItem.Status = 1
             Me.Close()
             Exit Sub
         End If
