@@ -592,11 +592,11 @@ Control_FormInputAuto_ListViewMainRefresh_Err:
                         ' two amounts in columns 3 and 4 go through mstrValue.
                         outFile.WriteLine("{0},{1},{2},{3},{4},{5}", _
                                              dgvDataGridViewInputMove.Rows(i).Cells(0).Value, _
-                                             typM_SelectMstAccountFrom.AccountName, _
-                                             typM_SelectMstAccountTo.AccountName, _
+                                             mstrCsvField(typM_SelectMstAccountFrom.AccountName), _
+                                             mstrCsvField(typM_SelectMstAccountTo.AccountName), _
                                              mstrValue(dgvDataGridViewInputMove.Rows(i).Cells(3).Value), _
                                              mstrValue(dgvDataGridViewInputMove.Rows(i).Cells(4).Value), _
-                                             dgvDataGridViewInputMove.Rows(i).Cells(5).Value)
+                                             mstrCsvField(dgvDataGridViewInputMove.Rows(i).Cells(5).Value))
                     End If
                 Next
             End If
@@ -651,7 +651,7 @@ Control_FormInputAuto_ListViewMainRefresh_Err:
                     Case Else
                         strName = dgvDataGridViewTable.Rows(i).Cells(0).Value
                 End Select
-                strLine = strName
+                strLine = mstrCsvField(strName)
 
                 ' 金額
                 For j As Integer = 1 To dgvDataGridViewTable.Columns.Count - 1
@@ -662,6 +662,7 @@ Control_FormInputAuto_ListViewMainRefresh_Err:
 
             outFile.Close()
         Catch ex As Exception
+            If outFile IsNot Nothing Then outFile.Close()
             typC_Common.Status = 9
             Return (typC_Common)
         End Try
