@@ -274,16 +274,21 @@ Partial Public Class FormMain
                         e.CellStyle.ForeColor = Color.FromKnownColor(KnownColor.WindowText)
                     End If
 
-                    If mobjInputAssistCurrencyId.GetValues(DataGridViewInputMove.Rows(e.RowIndex).Cells(1).Value)(0) = 0 Then
-                        ' Currency 0 shows at most two decimals and drops trailing zeros. For
-                        ' example, 1234.5 shows as "1,234.5" and 1234 as "1,234". Any other
-                        ' currency always shows two decimals, as in "1,234.50".
+                    Try
+                        If mobjInputAssistCurrencyId.GetValues(DataGridViewInputMove.Rows(e.RowIndex).Cells(1).Value)(0) = 0 Then
+                            ' Currency 0 shows at most two decimals and drops trailing zeros. For
+                            ' example, 1234.5 shows as "1,234.5" and 1234 as "1,234". Any other
+                            ' currency always shows two decimals, as in "1,234.50".
+                            e.CellStyle.Format = "#,##0.##"
+                        Else
+                            e.CellStyle.Format = "#,##0.00"
+                        End If
+                    Catch
+                        '通貨が取得できない場合は既定の書式で表示する
                         e.CellStyle.Format = "#,##0.##"
-                    Else
-                        e.CellStyle.Format = "#,##0.00"
-                    End If
+                    End Try
                 Catch exc As Exception
-                    ' A value that cannot be converted or looked up is shown as 0.
+                    ' A value that cannot be converted is shown as 0.
                     e.Value = 0D
                 End Try
             End If
@@ -301,11 +306,15 @@ Partial Public Class FormMain
                         e.CellStyle.ForeColor = Color.FromKnownColor(KnownColor.WindowText)
                     End If
 
-                    If mobjInputAssistCurrencyId.GetValues(DataGridViewInputMove.Rows(e.RowIndex).Cells(2).Value)(0) = 0 Then
+                    Try
+                        If mobjInputAssistCurrencyId.GetValues(DataGridViewInputMove.Rows(e.RowIndex).Cells(2).Value)(0) = 0 Then
+                            e.CellStyle.Format = "#,##0.##"
+                        Else
+                            e.CellStyle.Format = "#,##0.00"
+                        End If
+                    Catch
                         e.CellStyle.Format = "#,##0.##"
-                    Else
-                        e.CellStyle.Format = "#,##0.00"
-                    End If
+                    End Try
                 Catch exc As Exception
                     e.Value = 0D
                 End Try
