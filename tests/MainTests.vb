@@ -49,7 +49,7 @@ Public Class MainTests
     ''' <summary>
     ''' 収入・支出の表の 1 行を保存する（Id 0 は新規）。費目は支出の最初の費目、内訳はその最初の内訳。
     ''' </summary>
-    Private Shared Function Entry(ByVal Id As Integer, ByVal InputDate As Date, ByVal Amount As Decimal, ByVal Account As Integer, Optional ByVal DebitDate As Date = Nothing) As TypeC_FormMainInput_Out
+    Private Shared Function Entry(ByVal Id As Integer, ByVal InputDate As Date, ByVal Amount As Decimal, ByVal Account As Integer, Optional ByVal DebitDate As Date = Nothing, Optional ByVal Comment As String = "") As TypeC_FormMainInput_Out
         Dim typIn As New TypeC_FormMainInput_In
         typIn.InputId = Id
         typIn.InputDate = InputDate
@@ -60,7 +60,7 @@ Public Class MainTests
         typIn.InputAmount = Amount
         typIn.InputShop = ""
         typIn.InputAccount = Account
-        typIn.InputComment = ""
+        typIn.InputComment = Comment
         ' 引落日の無い行は記入日を送る（画面と同じ）
         typIn.InputDebitDate = If(DebitDate = Nothing, InputDate, DebitDate)
         Dim typOut As TypeC_FormMainInput_Out = Control_FormMainInput(typIn)
@@ -319,6 +319,21 @@ Public Class MainTests
             "前残,154225,",
             Model_SelectMstItem1(intFood).ItemName & ",1500,1500",
             CStr(typItem2.ItemName(1)) & ",1500,1500"}, strLines)
+    End Sub
+
+    <Fact>
+    Public Sub EntryCsvKeepsACommentWithACommaInOneField()
+        Book.OpenBook()
+        Entry(0, Today, 1500D, AccountCash, Comment:="米, 味噌")
+        Dim strFile As String = IO.Path.Combine(Book.ScratchFolder(), "input.csv")
+        Using frm As New FormMain
+            frm.Show()
+            Assert.Equal(0, Control_FormMain_CsvInput(frm.DataGridViewInput, frm.DataGridViewInputMove, strFile, 0).Status)
+        End Using
+
+        Dim strLines() As String = IO.File.ReadAllLines(strFile, System.Text.Encoding.GetEncoding(932))
+        Assert.Equal(2, strLines.Length)
+        Assert.Contains(",""米, 味噌"",", strLines(1))
     End Sub
 
     <Fact>

@@ -302,6 +302,15 @@ Public Class MasterTests
         Assert.Equal(0, Control_FormMstItem_Item2Delete(CInt(typSub.Item3Id(1))).Status)
         Assert.Equal({"(その他)", "家庭教師"}, Control_FormMstItem_ListBoxItem2Refresh(intSide).ItemName.Cast(Of String)().ToArray())
 
+        ' 内訳を別の費目（給与）に移すと、移した先の内訳の番号の続きになる
+        Dim intSalary As Integer = CInt(typIncome.SyunyuId(0))
+        typChange.Item3Id = CInt(typSub.Item3Id(2))
+        typChange.Item1Id = intSalary
+        typChange.ItemName = "家庭教師"
+        Assert.Equal(0, Control_FormMstItem2Details_OK(typChange).Status)
+        Dim intItem2Ids() As Integer = Model_SelectMstitem2List(intSalary).Item2Id.Cast(Of Integer)().ToArray()
+        Assert.Equal(intItem2Ids.Length, intItem2Ids.Distinct().Count())
+
         ' 費目の削除は内訳ごと
         Assert.Equal(0, Control_FormMstItem_Item1Delete(intSide).Status)
         Assert.Equal(0, Control_FormMstItem_OK().Status)

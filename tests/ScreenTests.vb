@@ -173,6 +173,31 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
+    Public Sub YearGridLastMonthLeavesThePreviousMonthAlone()
+        Book.OpenBook()
+        ' 今月を年度の最初の月にする：年間表の最後の月は前月と同じ月の数だが、来年のもの
+        SaveOptions(Month(Today), 1, FirstDayOfWeek.Sunday, "", 1, 1)
+        Using fomBudget As New FormBudget
+            fomBudget.Show()
+            fomBudget.TabControlMain.SelectedIndex = 1
+            Dim grdYear As DataGridView = fomBudget.DataGridViewYear
+            Dim grdMonth As DataGridView = fomBudget.DataGridViewMonth
+            Dim intRow As Integer = -1
+            For Each rowBudget As DataGridViewRow In grdMonth.Rows
+                If CStr(rowBudget.Cells(0).Value) = "　食費" Then intRow = rowBudget.Index
+            Next
+            Dim objPrevious As Object = grdMonth(1, intRow).Value
+
+            grdYear.CurrentCell = grdYear(12, intRow)
+            Assert.True(grdYear.BeginEdit(True))
+            grdYear.EditingControl.Text = "5000"
+            Assert.True(grdYear.EndEdit())
+            Assert.Equal(objPrevious, grdMonth(1, intRow).Value)
+            fomBudget.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BudgetMonthLabelIsAsHighAsItsText()
         Book.OpenBook()
         Using fomBudget As New FormBudget
