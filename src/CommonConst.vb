@@ -1,5 +1,5 @@
 ''' <summary>
-''' 共通定数（ModuleControl.5.vb／ModuleControl.9.vb の処理結果と区分）
+''' 共通定数（ModuleControl.PositionsAndSorts.vb／ModuleControl.MainWeekTable.vb の処理結果と区分）
 ''' </summary>
 Public Class CommonConst
 
