@@ -1,5 +1,3 @@
-Imports System.Globalization
-
 ''' <summary>
 ''' Delete operations against the local Access database. Every function runs on the shared
 ''' gadoConnection and joins gadoTransaction, so nothing here is committed or rolled back; that is
@@ -1155,7 +1153,7 @@ Module ModuleModelDelete
                 .Append("        TRNCURRENCY")
                 .Append(" WHERE")
                 .Append("        CURRENCYID      = " & CurrencyId)
-                .Append("   AND  APPLICATIONDATE =" & "#" & ApplicationDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#")
+                .Append("   AND  APPLICATIONDATE =" & "#" & gstrFncFormatDateSql(ApplicationDate) & "#")
 
             End With
 

@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Data.OleDb
-Imports System.Globalization
 Imports System.Text
 
 ''' <summary>
@@ -113,7 +112,7 @@ Module ModuleModelInsert
                 ' The date is concatenated between # marks, so the statement carries a date
                 ' literal rather than a quoted string. A Date field that was never set holds 1
                 ' January 0001 and is written as that value.
-                .Append(" #" & ArgData.NextDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,")       'NEXTDATE      
+                .Append(" #" & gstrFncFormatDateSql(ArgData.NextDate) & "#,")       'NEXTDATE      
                 .Append(" " & ArgData.AmountFrom & ",")       'AMOUNTFROM    
                 .Append(" " & ArgData.AmountTo & ",")         'AMOUNTTO   
                 .Append(" " & ArgData.Quantity & ",")         'QUANTITY     
@@ -259,7 +258,7 @@ Module ModuleModelInsert
                 .Append(" " & ArgData.AutoInputId & ",")  'AUTOINPUTID  
                 ' NextDate again becomes a # date literal; an unset value goes in as 1 January
                 ' 0001.
-                .Append(" #" & ArgData.NextDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,")   'NEXTDATE     
+                .Append(" #" & gstrFncFormatDateSql(ArgData.NextDate) & "#,")   'NEXTDATE     
                 .Append(" " & ArgData.Item1Id & ",")      'ITEM1ID      
                 .Append(" " & ArgData.Item2Id & ",")      'ITEM2ID      
                 .Append(" " & ArgData.GoodsId & ",")      'GOODSID      
@@ -981,7 +980,7 @@ Module ModuleModelInsert
             strSQL = strSQL & "COMMENT "        'COMMENT       
             strSQL = strSQL & ") values ("
             strSQL = strSQL & "" & ArgData.Id & ","           'ID            
-            strSQL = strSQL & "#" & ArgData.BalanceDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#," 'BALANCEDATE   
+            strSQL = strSQL & "#" & gstrFncFormatDateSql(ArgData.BalanceDate) & "#," 'BALANCEDATE   
             strSQL = strSQL & "" & ArgData.BalanceKbn & ","   'BALANCEKBN    
             strSQL = strSQL & "" & ArgData.Item1Id & ","      'ITEM1ID       
             strSQL = strSQL & "" & ArgData.Item2Id & ","      'ITEM2ID       
@@ -998,7 +997,7 @@ Module ModuleModelInsert
             strSQL = strSQL & "" & ArgData.LinkId & ","         'LINKID        
             ' DebitDate is always part of the statement, so there is no case where the column is
             ' left out.
-            strSQL = strSQL & "#" & ArgData.DebitDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,"    'DEBITDATE     
+            strSQL = strSQL & "#" & gstrFncFormatDateSql(ArgData.DebitDate) & "#,"    'DEBITDATE     
             strSQL = strSQL & "'" & gstrFncReplaceString(ArgData.Comment) & "')" 'COMMENT        
 
             cmmCommand.Connection = gadoConnection
@@ -1053,7 +1052,7 @@ Module ModuleModelInsert
             strSQL = strSQL & "COMMENT "      'COMMENT       
             strSQL = strSQL & ") values ("
             strSQL = strSQL & "" & ArgData.Id & ","           'ID            
-            strSQL = strSQL & "#" & ArgData.ScDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,"     'SCDATE        
+            strSQL = strSQL & "#" & gstrFncFormatDateSql(ArgData.ScDate) & "#,"     'SCDATE        
             strSQL = strSQL & "'" & gstrFncReplaceString(ArgData.Comment) & "')" 'COMMENT        
 
             cmmCommand.Connection = gadoConnection
@@ -1110,7 +1109,7 @@ Module ModuleModelInsert
             strSQL = strSQL & "RATE            "     'RATE           
             strSQL = strSQL & ") values ("
             strSQL = strSQL & "" & ArgData.CurrencyId & "," 'CURRENCYID     
-            strSQL = strSQL & "#" & ArgData.ApplicationDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,"  'APPLICATIONDATE
+            strSQL = strSQL & "#" & gstrFncFormatDateSql(ArgData.ApplicationDate) & "#,"  'APPLICATIONDATE
             strSQL = strSQL & "" & ArgData.Rate & ")"               'RATE           
 
             cmmCommand.Connection = gadoConnection

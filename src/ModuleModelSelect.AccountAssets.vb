@@ -1,5 +1,4 @@
 Imports System.Data.OleDb
-Imports System.Globalization
 Imports System.Text
 
 Partial Module ModuleModelSelect
@@ -285,7 +284,7 @@ Partial Module ModuleModelSelect
                 ' database between # delimiters. That text must be one the database reads as the
                 ' same day. A time part other than midnight is carried into the literal and must
                 ' then match BALANCEDATE exactly.
-                .Append(" where  BALANCEDATE =#" & DebitDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#")
+                .Append(" where  BALANCEDATE =#" & gstrFncFormatDateSql(DebitDate) & "#")
                 .Append("   and  ACCOUNTIDTO = " & AccountId)
                 ' Only rows with AUTOINPUT 1 that pay into the account through ACCOUNTIDTO match;
                 ' rows where the account is ACCOUNTIDFROM do not. There is no ORDER BY, so when
@@ -425,7 +424,7 @@ Partial Module ModuleModelSelect
                 .Append("         WHERE")
                 ' The same date-literal rule applies as for the other # comparisons: the text form
                 ' of BaseDate must be read by the database as the intended date.
-                .Append("            TRNCURRENCY.APPLICATIONDATE <= #" & BaseDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#")
+                .Append("            TRNCURRENCY.APPLICATIONDATE <= #" & gstrFncFormatDateSql(BaseDate) & "#")
                 .Append("         GROUP BY")
                 .Append("            CURRENCYID")
                 .Append("         ) AS TCR2")
@@ -697,7 +696,7 @@ Partial Module ModuleModelSelect
                 .Append(" from     TRNCALENDAR")
                 ' SCDATE is matched by equality. If several calendar rows share the date, all are
                 ' read and the fields of the last one read are returned.
-                .Append(" where    SCDATE = #" & ScDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#")
+                .Append(" where    SCDATE = #" & gstrFncFormatDateSql(ScDate) & "#")
 
             End With
 

@@ -3,7 +3,6 @@ Option Explicit On
 
 Imports System.Data.OleDb
 Imports System.Text
-Imports System.Globalization
 
 Partial Module ModuleModelSelect
 
@@ -102,9 +101,9 @@ Partial Module ModuleModelSelect
                 .Append("                 MSTASSETS")
                 .Append("             WHERE")
                 ' Both date bounds are inclusive.
-                .Append("                 TRNBALANCE.BALANCEDATE   >= #" & SelectFromDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & _
+                .Append("                 TRNBALANCE.BALANCEDATE   >= #" & gstrFncFormatDateSql(SelectFromDate) & _
                                                                     "#    AND")
-                .Append("                 TRNBALANCE.BALANCEDATE   <= #" & SelectToDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & _
+                .Append("                 TRNBALANCE.BALANCEDATE   <= #" & gstrFncFormatDateSql(SelectToDate) & _
                                                                     "#      AND")
                 .Append("                 TRNBALANCE.ACCOUNTIDFROM  =  MSTASSETS.ACCOUNTID        AND")
                 .Append("                 MSTASSETS.ASSETSKBN       =  10                         AND")
@@ -229,9 +228,9 @@ Partial Module ModuleModelSelect
                 .Append("                 TRNCURRENCY,")
                 .Append("                 MSTASSETS")
                 .Append("             WHERE")
-                .Append("                 TRNBALANCE.BALANCEDATE >= #" & SelectFromDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & _
+                .Append("                 TRNBALANCE.BALANCEDATE >= #" & gstrFncFormatDateSql(SelectFromDate) & _
                                                                   "#      AND")
-                .Append("                 TRNBALANCE.BALANCEDATE <= #" & SelectToDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & _
+                .Append("                 TRNBALANCE.BALANCEDATE <= #" & gstrFncFormatDateSql(SelectToDate) & _
                                                                   "#        AND")
                 .Append("                 TRNBALANCE.ACCOUNTIDFROM  =  MSTASSETS.ACCOUNTID        AND")
                 .Append("                 MSTASSETS.ASSETSKBN       =  10                         AND")
@@ -431,9 +430,9 @@ Partial Module ModuleModelSelect
                 .Append("                 TRNCURRENCY,")
                 .Append("                 MSTASSETS")
                 .Append("             WHERE")
-                .Append("                 TRNBALANCE.BALANCEDATE   >= #" & SelectFromDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & _
+                .Append("                 TRNBALANCE.BALANCEDATE   >= #" & gstrFncFormatDateSql(SelectFromDate) & _
                                                                     "#    AND")
-                .Append("                 TRNBALANCE.BALANCEDATE   <= #" & SelectToDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & _
+                .Append("                 TRNBALANCE.BALANCEDATE   <= #" & gstrFncFormatDateSql(SelectToDate) & _
                                                                     "#      AND")
                 .Append("                 TRNBALANCE.ACCOUNTIDFROM  =  MSTASSETS.ACCOUNTID        AND")
                 .Append("                 MSTASSETS.ASSETSKBN       =  10                         AND")

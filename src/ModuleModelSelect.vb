@@ -1,8 +1,5 @@
 Option Strict Off
 Option Explicit On
-
-Imports System.Globalization
-
 Partial Module ModuleModelSelect
 
     '================================================================================
@@ -109,8 +106,8 @@ Partial Module ModuleModelSelect
                 .Append("   WHERE")
                 ' The dates are written into the text as Jet #...# literals, not as parameters.
                 ' This keeps the positional parameter list limited to the keywords.
-                .Append("          BALANCEDATE >= #" & FromSelectDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "# ")
-                .Append("     and  BALANCEDATE <= #" & ToSelectDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "# ")
+                .Append("          BALANCEDATE >= #" & gstrFncFormatDateSql(FromSelectDate) & "# ")
+                .Append("     and  BALANCEDATE <= #" & gstrFncFormatDateSql(ToSelectDate) & "# ")
                 .Append("     and (BALANCEKBN   = " & 20)
                 .Append("      or  BALANCEKBN   = " & 60 & ")")
                 ' A transfer is stored as two TRNBALANCE rows that point at each other through
@@ -341,8 +338,8 @@ Partial Module ModuleModelSelect
                 ' The keyword clause sits inside the inner query because the IT1, IT2, GOO, SHP
                 ' and ACC aliases only exist there.
                 .Append("         (" & strKeyWord & ") " & "  AND")
-                .Append("         BLN.BALANCEDATE >= #" & FromSelectDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "# AND")
-                .Append("         BLN.BALANCEDATE <= #" & ToSelectDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "# AND")
+                .Append("         BLN.BALANCEDATE >= #" & gstrFncFormatDateSql(FromSelectDate) & "# AND")
+                .Append("         BLN.BALANCEDATE <= #" & gstrFncFormatDateSql(ToSelectDate) & "# AND")
                 ' Only entries with BALANCEKBN 10 or 50 are searched here. Transfers are handled
                 ' by Model_SelectMoveSearch_List.
                 .Append("        (BLN.BALANCEKBN   =  " & 10)

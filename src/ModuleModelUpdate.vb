@@ -1,5 +1,3 @@
-Imports System.Globalization
-
 Module ModuleModelUpdate
 
     ''' <summary>
@@ -346,7 +344,7 @@ Module ModuleModelUpdate
                 .Append(" update TRNAUTOINPUTMOVE set ")
                 ' The # signs mark a date literal for the provider. CStr renders NextDate in the
                 ' current culture's date format and adds the time only when it is not midnight.
-                .Append("        NEXTDATE        =#" & NextDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#")
+                .Append("        NEXTDATE        =#" & gstrFncFormatDateSql(NextDate) & "#")
                 .Append(" where ")
                 .Append("        AUTOINPUTMOVEID = " & Id)
             End With
@@ -388,7 +386,7 @@ Module ModuleModelUpdate
 
             With strSQL
                 .Append(" update TRNAUTOINPUT set ")
-                .Append("        NEXTDATE      =#" & NextDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#")
+                .Append("        NEXTDATE      =#" & gstrFncFormatDateSql(NextDate) & "#")
                 .Append(" where ")
                 .Append("        AUTOINPUTID   = " & Id)
             End With
@@ -433,7 +431,7 @@ Module ModuleModelUpdate
                 .Append(" update TRNAUTOINPUTMOVE set ")
                 ' NextDate is converted implicitly here, which gives the same text as the explicit
                 ' CStr in Model_UpdateTrnAutoInputMove_NextDate.
-                .Append("        NEXTDATE        =#" & ArgData.NextDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,")
+                .Append("        NEXTDATE        =#" & gstrFncFormatDateSql(ArgData.NextDate) & "#,")
                 .Append("        AMOUNTFROM      = " & ArgData.AmountFrom & ",")
                 .Append("        AMOUNTTO        = " & ArgData.AmountTo & ",")
                 .Append("        QUANTITY        = " & ArgData.Quantity & ",")
@@ -506,7 +504,7 @@ Module ModuleModelUpdate
 
             With strSQL
                 .Append(" update TRNAUTOINPUT set ")
-                .Append("        NEXTDATE      =#" & ArgData.NextDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,")
+                .Append("        NEXTDATE      =#" & gstrFncFormatDateSql(ArgData.NextDate) & "#,")
                 .Append("        ITEM1ID       = " & ArgData.Item1Id & ",")
                 .Append("        ITEM2ID       = " & ArgData.Item2Id & ",")
                 .Append("        GOODSID       = " & ArgData.GoodsId & ",")
@@ -1070,7 +1068,7 @@ Module ModuleModelUpdate
             ' record. For a credit row, Model_UpdateCredit leaves the goods and link columns
             ' alone.
             strSQL = "update TRNBALANCE set "
-            strSQL = strSQL & "BALANCEDATE = #" & ArgData.BalanceDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,"
+            strSQL = strSQL & "BALANCEDATE = #" & gstrFncFormatDateSql(ArgData.BalanceDate) & "#,"
             strSQL = strSQL & "BALANCEKBN = " & ArgData.BalanceKbn & ","
             strSQL = strSQL & "ITEM1ID = " & ArgData.Item1Id & ","
             strSQL = strSQL & "ITEM2ID = " & ArgData.Item2Id & ","
@@ -1085,7 +1083,7 @@ Module ModuleModelUpdate
             ' LINKID and AUTOINPUT are stored as passed. The row that LINKID refers to is not
             ' touched by this statement.
             strSQL = strSQL & "LINKID = " & ArgData.LinkId & ","
-            strSQL = strSQL & "DEBITDATE = #" & ArgData.DebitDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,"
+            strSQL = strSQL & "DEBITDATE = #" & gstrFncFormatDateSql(ArgData.DebitDate) & "#,"
             strSQL = strSQL & "COMMENT = '" & gstrFncReplaceString(ArgData.Comment) & "' "
             strSQL = strSQL & " where "
             strSQL = strSQL & "ID = " & ArgData.Id
@@ -1126,7 +1124,7 @@ Module ModuleModelUpdate
             ' QUANTITY, PRICE and LINKID are left out, so those columns keep what the row already
             ' held.
             strSQL = "update TRNBALANCE set "
-            strSQL = strSQL & "BALANCEDATE = #" & ArgData.BalanceDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,"
+            strSQL = strSQL & "BALANCEDATE = #" & gstrFncFormatDateSql(ArgData.BalanceDate) & "#,"
             strSQL = strSQL & "BALANCEKBN = " & ArgData.BalanceKbn & ","
             strSQL = strSQL & "ITEM1ID = " & ArgData.Item1Id & ","
             strSQL = strSQL & "ITEM2ID = " & ArgData.Item2Id & ","
@@ -1134,7 +1132,7 @@ Module ModuleModelUpdate
             strSQL = strSQL & "ACCOUNTIDFROM = " & ArgData.AccountIdFrom & ","
             strSQL = strSQL & "ACCOUNTIDTO = " & ArgData.AccountIdTo & ","
             strSQL = strSQL & "AUTOINPUT = " & ArgData.AutoInput & ","
-            strSQL = strSQL & "DEBITDATE = #" & ArgData.DebitDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,"
+            strSQL = strSQL & "DEBITDATE = #" & gstrFncFormatDateSql(ArgData.DebitDate) & "#,"
             strSQL = strSQL & "COMMENT = '" & gstrFncReplaceString(ArgData.Comment) & "' "
             strSQL = strSQL & " where "
             strSQL = strSQL & "ID = " & ArgData.Id
@@ -1617,7 +1615,7 @@ Module ModuleModelUpdate
             ' ID selects the row and both SCDATE and COMMENT are replaced. An unchanged date still
             ' has to be passed in.
             strSQL = "update TRNCALENDAR set "
-            strSQL = strSQL & "SCDATE = #" & ArgData.ScDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,"
+            strSQL = strSQL & "SCDATE = #" & gstrFncFormatDateSql(ArgData.ScDate) & "#,"
             strSQL = strSQL & "COMMENT = '" & gstrFncReplaceString(ArgData.Comment) & "' "
             strSQL = strSQL & " where "
             strSQL = strSQL & "ID = " & ArgData.Id
@@ -1666,7 +1664,7 @@ Module ModuleModelUpdate
 
             strSQL = strSQL & " where "
             strSQL = strSQL & "       CURRENCYID      = " & ArgData.CurrencyId
-            strSQL = strSQL & "   and APPLICATIONDATE = #" & ArgData.ApplicationDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#"
+            strSQL = strSQL & "   and APPLICATIONDATE = #" & gstrFncFormatDateSql(ArgData.ApplicationDate) & "#"
 
             objCmd.Connection = gadoConnection
             objCmd.Transaction = gadoTransaction
@@ -1704,14 +1702,14 @@ Module ModuleModelUpdate
             ' rate are replaced in one statement. Changing the date moves the existing row rather
             ' than deleting one and inserting another.
             strSQL = "update TRNCURRENCY set "
-            strSQL = strSQL & "APPLICATIONDATE =#" & ArgData.InputApplicationDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#,"
+            strSQL = strSQL & "APPLICATIONDATE =#" & gstrFncFormatDateSql(ArgData.InputApplicationDate) & "#,"
             strSQL = strSQL & "RATE            = " & ArgData.inputRate & " "
 
             strSQL = strSQL & " where "
             strSQL = strSQL & "       CURRENCYID      = " & ArgData.KeyCurrencyId
             ' The key date has to equal the stored value exactly, time part included. A key that
             ' matches nothing leaves the table unchanged and still reports Status 0.
-            strSQL = strSQL & "   and APPLICATIONDATE = #" & ArgData.KeyApplicationDate.ToString("yyyy/MM/dd HH:mm:ss", CultureInfo.InvariantCulture) & "#"
+            strSQL = strSQL & "   and APPLICATIONDATE = #" & gstrFncFormatDateSql(ArgData.KeyApplicationDate) & "#"
 
             objCmd.Connection = gadoConnection
             objCmd.Transaction = gadoTransaction

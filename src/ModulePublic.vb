@@ -1071,6 +1071,14 @@ Module ModulePublic
     End Function
 
     ''' <summary>
+    ''' A date as the SQL's #...# literals take it: yyyy/MM/dd HH:mm:ss in the invariant culture,
+    ''' which Jet reads the same under every regional setting.
+    ''' </summary>
+    Public Function gstrFncFormatDateSql(ByVal arg As Date) As String
+        Return arg.ToString("yyyy/MM/dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>
     ''' "ddd" is the culture's short day name. 2024/03/20 gives "3/20(Wed)" under an English
     ''' culture.
     ''' </summary>
