@@ -577,8 +577,8 @@ Public Class FormRate
                 Continue For
             End If
 
-            ' The record is found by currency and by the value in the visible date column.
-            typRtn = Control_FormRate_ToolStripMenuItemDelete_Click(gintFncSelectComboBoxKey(ComboBoxCurrency, mobjAssistCurrencyKey), CDate(DataGridViewInput.Rows(DataGridViewInput.SelectedRows.Item(i).Index).Cells(mC_ColumnIndex_InputDate).Value))
+            ' The record is found by currency and by the stored date in the hidden key column.
+            typRtn = Control_FormRate_ToolStripMenuItemDelete_Click(gintFncSelectComboBoxKey(ComboBoxCurrency, mobjAssistCurrencyKey), CDate(DataGridViewInput.Rows(DataGridViewInput.SelectedRows.Item(i).Index).Cells(mC_ColumnIndex_InputDateKey).Value))
 
             If typRtn.Status = EnumStatus.KOTEI Then
                 '削除成功

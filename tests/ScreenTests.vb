@@ -236,6 +236,53 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
+    Public Sub RateRowsAreChangedAndDeletedByTheirStoredDate()
+        Book.OpenBook()
+        Dim typLoad As TypeC_FormRate_Load = Control_FormRate_Load()
+        RateInput(True, Nothing, #12/10/2026#, 141D)
+        RateInput(True, Nothing, #12/15/2026#, 146D)
+        Control_FormRate_OK(typLoad.AssistCurrencyKey, typLoad.FirstRate)
+
+        Using timMessage As New Timer, fomRate As New FormRate
+            ' 更新の失敗（E902）は題を控えて閉じ、削除の問い合わせ（Q101）には「はい」で答える
+            Dim strShown As String = ""
+            timMessage.Interval = 100
+            AddHandler timMessage.Tick, Sub()
+                                            For Each fomOpen As Form In Application.OpenForms
+                                                If fomOpen.Text.StartsWith("E902") Then
+                                                    strShown = fomOpen.Text
+                                                    fomOpen.Close()
+                                                    Exit For
+                                                ElseIf fomOpen.Text.StartsWith("Q101") Then
+                                                    fomOpen.DialogResult = DialogResult.Yes
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End Sub
+            timMessage.Start()
+            fomRate.Show()
+            fomRate.ComboBoxCurrency.SelectedIndex = typLoad.AssistCurrencyKey.IndexOf(mC_Dollar)
+
+            ' 12/15 の行の日付を2度変えると、2度目も保存した日付の記録に書く
+            Dim grdInput As DataGridView = fomRate.DataGridViewInput
+            grdInput(1, 1).Value = "2026/12/16"
+            grdInput(1, 1).Value = "2026/12/17"
+            ' 12/10 の行を 12/17 に変えると重複で保存されず、その行を削除すると 12/10 の記録が消える
+            grdInput(1, 0).Value = "2026/12/17"
+            Assert.Equal("E902 - Telroro LifePlus", strShown)
+            grdInput.ClearSelection()
+            grdInput.Rows(0).Selected = True
+            fomRate.ToolStripMenuItemDelete.PerformClick()
+            fomRate.ButtonOk.PerformClick()
+        End Using
+
+        Dim typList As TypeC_FormRate_InputDataSet = Control_FormRate_InputDataSet(mC_Dollar)
+        Assert.Equal(2, typList.InputDate.Count)
+        Assert.Equal(#12/17/2026#, CDate(typList.InputDate(1)))
+        Assert.Equal(146D, CDec(typList.InputRate(1)))
+    End Sub
+
+    <Fact>
     Public Sub DatedRateDiscarded()
         Book.OpenBook()
         Assert.Equal(0, Control_FormRate_Load().Status)
