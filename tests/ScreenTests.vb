@@ -89,6 +89,27 @@ Public Class ScreenTests
         Book.ReadSettings()
     End Sub
 
+    ''' <summary>
+    ''' モーダルの MessageBox を題の先頭のコードで見つけ、題を控えてそのコードの答えで閉じる
+    ''' </summary>
+    Private Shared Function AnswerMessages(ByVal timMessage As Timer, ByVal Answers As Dictionary(Of String, DialogResult)) As List(Of String)
+        Dim lstShown As New List(Of String)
+        timMessage.Interval = 100
+        AddHandler timMessage.Tick, Sub()
+                                        For Each fomOpen As Form In Application.OpenForms
+                                            For Each strCode As String In Answers.Keys
+                                                If fomOpen.Text.StartsWith(strCode) Then
+                                                    lstShown.Add(fomOpen.Text)
+                                                    fomOpen.DialogResult = Answers(strCode)
+                                                    Exit Sub
+                                                End If
+                                            Next
+                                        Next
+                                    End Sub
+        timMessage.Start()
+        Return lstShown
+    End Function
+
 #Region "予算"
 
     <Fact>
@@ -141,20 +162,9 @@ Public Class ScreenTests
     <Fact>
     Public Sub BudgetGridRefusesANonNumberWithW103()
         Book.OpenBook()
-        Dim strShown As String = ""
         Using timMessage As New Timer, fomBudget As New FormBudget
             ' W103 はモーダルの MessageBox で出るので、出たら題を控えて閉じる
-            timMessage.Interval = 100
-            AddHandler timMessage.Tick, Sub()
-                                            For Each fomOpen As Form In Application.OpenForms
-                                                If fomOpen.Text.StartsWith("W103") Then
-                                                    strShown = fomOpen.Text
-                                                    fomOpen.Close()
-                                                    Exit For
-                                                End If
-                                            Next
-                                        End Sub
-            timMessage.Start()
+            Dim lstShown As List(Of String) = AnswerMessages(timMessage, New Dictionary(Of String, DialogResult) From {{"W103", DialogResult.OK}})
             fomBudget.Show()
 
             ' 月間表の食費の当月予算に数値でない値を入れて確定すると、CellValidating が W103 を出して編集を続ける
@@ -165,7 +175,7 @@ Public Class ScreenTests
             Assert.True(grdMonth.BeginEdit(True))
             grdMonth.EditingControl.Text = "abc"
             Assert.False(grdMonth.EndEdit())
-            Assert.Equal("W103 - Telroro LifePlus", strShown)
+            Assert.Equal("W103 - Telroro LifePlus", lstShown.Single())
             Assert.True(grdMonth.IsCurrentCellInEditMode)
             grdMonth.CancelEdit()
             fomBudget.Close()
@@ -244,22 +254,8 @@ Public Class ScreenTests
         Control_FormRate_OK(typLoad.AssistCurrencyKey, typLoad.FirstRate)
 
         Using timMessage As New Timer, fomRate As New FormRate
-            ' 更新の失敗（E902）は題を控えて閉じ、削除の問い合わせ（Q101）には「はい」で答える
-            Dim strShown As String = ""
-            timMessage.Interval = 100
-            AddHandler timMessage.Tick, Sub()
-                                            For Each fomOpen As Form In Application.OpenForms
-                                                If fomOpen.Text.StartsWith("E902") Then
-                                                    strShown = fomOpen.Text
-                                                    fomOpen.Close()
-                                                    Exit For
-                                                ElseIf fomOpen.Text.StartsWith("Q101") Then
-                                                    fomOpen.DialogResult = DialogResult.Yes
-                                                    Exit For
-                                                End If
-                                            Next
-                                        End Sub
-            timMessage.Start()
+            ' 更新の失敗（E902）は閉じ、削除の問い合わせ（Q101）には「はい」で答える
+            Dim lstShown As List(Of String) = AnswerMessages(timMessage, New Dictionary(Of String, DialogResult) From {{"E902", DialogResult.OK}, {"Q101", DialogResult.Yes}})
             fomRate.Show()
             fomRate.ComboBoxCurrency.SelectedIndex = typLoad.AssistCurrencyKey.IndexOf(mC_Dollar)
 
@@ -269,7 +265,7 @@ Public Class ScreenTests
             grdInput(1, 1).Value = "2026/12/17"
             ' 12/10 の行を 12/17 に変えると重複で保存されず、その行を削除すると 12/10 の記録が消える
             grdInput(1, 0).Value = "2026/12/17"
-            Assert.Equal("E902 - Telroro LifePlus", strShown)
+            Assert.Equal("E902 - Telroro LifePlus", lstShown.Single())
             grdInput.ClearSelection()
             grdInput.Rows(0).Selected = True
             fomRate.ToolStripMenuItemDelete.PerformClick()
